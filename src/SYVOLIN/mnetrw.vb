@@ -533,9 +533,9 @@ Module mnetrw
                 Call ntempin(fname, format, partsout, tempp, tempn, revprt)
             Case "Excel Data"
                 ' The Excel readers take a fixed "0" or "1" mode in place of revprt.
-                Call npexcelr(fname, format, partsout, tempp, tempn, "0")
+                Call mnpexcelr.npexcelr(fname, format, partsout, tempp, tempn, "0")
             Case "Excel Data1"
-                Call npexcelr(fname, format, partsout, tempp, tempn, "1")
+                Call mnpexcelr.npexcelr(fname, format, partsout, tempp, tempn, "1")
             Case "TYPE01"
                 Call nty01in(fname, format, partsout, tempp, tempn, revprt)
             Case "TYPE02"

@@ -1,0 +1,4 @@
+Namespace MELVARIX_CHANGE_EX
+Public Class fmaincmp
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace SYVOLIN
+Public Class Fmain
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace SYVOLIN
+Public Class fmainchk
+End Class
+End Namespace
