@@ -47,6 +47,13 @@ Namespace Microsoft.Office.Interop.Excel
                 Return New Workbook(app, WorkbookFactory.Create(fs))
             End Using
         End Function
+
+        ' A new workbook of one empty sheet, in Excel's default (.xlsx) form.
+        Public Function Add() As Workbook
+            Dim book As New NPOI.XSSF.UserModel.XSSFWorkbook()
+            book.CreateSheet("Sheet1")
+            Return New Workbook(app, book)
+        End Function
     End Class
 
     Public Class Workbook
