@@ -90,17 +90,16 @@ Public Class Fbcpn
 
         Loop
         FileClose(1)
-        If cell_read_start = 0 And cell_read_end2 = 1 Or cell_read_start = 0 And cell_read_end2 = 0 Then
-            save_all = save_all & "PNCHANGE END:" & str1
-            save_all = save_all & "NET SET END:" & str1
-        ElseIf cell_read_end2 = 0 Then
-            save_all = save_all & "NET SET END:" & str1
-        End If
-        ' With no "PNCHANGE START:" an empty rule section is appended, so the save step has a
-        ' start line to write rules under.
+        ' With no "PNCHANGE START:" an empty rule section is appended before NET SET END:, so the
+        ' save step has a start line to write rules under.
         If potest = 0 Then
             save_all = save_all & "PNCHANGE START:" & str1
             save_all = save_all & "PNCHANGE END:" & str1
+            save_all = save_all & "NET SET END:" & str1
+        ElseIf cell_read_start = 0 Then
+            save_all = save_all & "PNCHANGE END:" & str1
+            save_all = save_all & "NET SET END:" & str1
+        ElseIf cell_read_end2 = 0 Then
             save_all = save_all & "NET SET END:" & str1
         End If
         ' The file is rewritten only when a marker was missing. A complete file is left untouched.

@@ -150,13 +150,11 @@ Public Class Fbcp
                 Next
                 GY = 1
             Else
-                ' Reading stops at the section end, so lines after PCHANGE END: are not carried
-                ' over. GY = 10 records that the file's own NET SET END: was copied, so it is not
+                ' GY = 10 records that the file's own NET SET END: was copied, so it is not
                 ' appended a second time.
                 If k = "PCHANGE END:" Then
                     SETTEXT = SETTEXT & k & MC
                     GY = 0
-                    Exit Do
                 ElseIf k = "NET SET END:" Then
                     SETTEXT = SETTEXT & k & MC
                     GY = 10
