@@ -32,7 +32,7 @@ Public Class Fbcp
         Dim wfname As String = SYVOLIN.Fmain.TextBox9.Text
 
 
-        If System.IO.File.Exists(wfname) = False Then MsgBox("ネット名設定ファイルがありません。")
+        If System.IO.File.Exists(wfname) = False Then MsgBox("ネット名設定ファイルがありません。") : Exit Sub
 
         '設定ファイルから 設定をくりかえし読み込む END:まで
         FileOpen(1, wfname, OpenMode.Input)
@@ -131,7 +131,7 @@ Public Class Fbcp
         NC = SP - 1
 
         Dim wfname As String = SYVOLIN.Fmain.TextBox9.Text
-        If System.IO.File.Exists(wfname) = False Then MsgBox("ネット名設定ファイルがありません。")
+        If System.IO.File.Exists(wfname) = False Then MsgBox("ネット名設定ファイルがありません。") : Exit Sub
 
 
         Dim k As String
