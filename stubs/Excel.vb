@@ -52,7 +52,7 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Workbook
         Friend ReadOnly Application As Application
         Private book As IWorkbook
-        Private savedName As String
+        Friend SavedName As String
 
         Friend Sub New(app As Application, book As IWorkbook)
             Application = app
@@ -73,15 +73,10 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public Sub SaveAs(Filename As String)
-            savedName = Filename
-            Save()
-        End Sub
-
         ' Called after each cell change: writes the workbook to the name it was saved under, if any.
         Friend Sub Save()
-            If savedName Is Nothing Then Return
-            Using fs As New FileStream(savedName, FileMode.Create, FileAccess.Write)
+            If SavedName Is Nothing Then Return
+            Using fs As New FileStream(SavedName, FileMode.Create, FileAccess.Write)
                 book.Write(fs)
             End Using
         End Sub
@@ -107,8 +102,10 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
+        ' Saves the whole workbook under the name, as Excel does.
         Public Sub SaveAs(Filename As String)
-            Workbook.SaveAs(Filename)
+            Workbook.SavedName = Filename
+            Workbook.Save()
         End Sub
     End Class
 
@@ -159,6 +156,8 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(value As Object)
                 Dim sheetRow As IRow = ws.Sheet.GetRow(Row - 1)
+                ' As in Excel, "" leaves the cell empty.
+                If "".Equals(value) Then value = Nothing
                 If sheetRow Is Nothing Then
                     If value Is Nothing Then Return
                     sheetRow = ws.Sheet.CreateRow(Row - 1)
