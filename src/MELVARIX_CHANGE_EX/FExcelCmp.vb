@@ -346,7 +346,7 @@ Public Class FExcelCmp
                                 If siem_ex1(ii, ii3) <> siem_ex2(ii2, ii3) Then
                                     i_dif = 1
                                     sl_dtp = CStr(ii + strow - 1)
-                                    sl_dtp2 = CStr(ii2 + strow - 1) & sl_ent
+                                    sl_dtp2 = CStr(ii2 + strow - 1)
                                     sd_ex3 = sd_ex3 & siem_ex1(ii, ii3) & " , "
                                     sd_ex4 = sd_ex4 & siem_ex2(ii2, ii3) & " , "
                                 End If
@@ -357,7 +357,7 @@ Public Class FExcelCmp
                             If i_dif = 1 Then
                                 '/* 結果の出力 */
                                 sn_ex1 = sn_ex1 & "比較ファイル１; " & sl_dtp & "行 " & sd_ex1 & sl_ent
-                                sn_ex1 = sn_ex1 & "比較ファイル２; " & sl_dtp & "行 " & sd_ex2 & sl_ent
+                                sn_ex1 = sn_ex1 & "比較ファイル２; " & sl_dtp2 & "行 " & sd_ex2 & sl_ent
 
                                 sn_ex1 = sn_ex1 & "１の異なる箇所;  　" & sd_ex3 & sl_ent
                                 sn_ex1 = sn_ex1 & "２の異なる箇所;    " & sd_ex4 & sl_ent
