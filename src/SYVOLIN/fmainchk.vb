@@ -131,7 +131,7 @@ Public Class fmainchk
                 sheet.Cells(r, 2).Value = ";"
                 r = r + 1
             Next q
-            book.SaveAs(netout1)
+            sheet.SaveAs(netout1)
             book.Close(False)
             xls.Quit()
             sheet = Nothing
