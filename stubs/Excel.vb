@@ -2,9 +2,6 @@
 ' which reads and writes real .xls (HSSF) and .xlsx (XSSF) files, and has only the members the
 ' program calls. Having no window, a workbook that has been saved under a name with SaveAs is
 ' written to that file again each time a cell value is set; one never SaveAs'ed is not written.
-Imports System
-Imports System.IO
-Imports NPOI.SS.UserModel
 
 Namespace Microsoft.Office.Interop.Excel
 
@@ -43,8 +40,8 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Function Open(Filename As String, Optional UpdateLinks As Object = Nothing, Optional [ReadOnly] As Object = Nothing) As Workbook
             ' The file is read into memory and let go, so that SaveAs may write over it.
-            Using fs As New FileStream(Filename, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                Return New Workbook(app, WorkbookFactory.Create(fs))
+            Using fs As New System.IO.FileStream(Filename, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
+                Return New Workbook(app, NPOI.SS.UserModel.WorkbookFactory.Create(fs))
             End Using
         End Function
 
@@ -58,10 +55,10 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Workbook
         Friend ReadOnly Application As Application
-        Private book As IWorkbook
+        Private book As NPOI.SS.UserModel.IWorkbook
         Friend SavedName As String
 
-        Friend Sub New(app As Application, book As IWorkbook)
+        Friend Sub New(app As Application, book As NPOI.SS.UserModel.IWorkbook)
             Application = app
             Me.book = book
         End Sub
@@ -69,7 +66,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' A number picks the sheet by its place (from 1), a string by its name.
         Public ReadOnly Property Worksheets(Index As Object) As Worksheet
             Get
-                Dim sheet As ISheet
+                Dim sheet As NPOI.SS.UserModel.ISheet
                 If TypeOf Index Is String Then
                     sheet = book.GetSheet(Index)
                     If sheet Is Nothing Then Throw New ArgumentException("No worksheet named " & Index)
@@ -83,7 +80,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' Called after each cell change: writes the workbook to the name it was saved under, if any.
         Friend Sub Save()
             If SavedName Is Nothing Then Return
-            Using fs As New FileStream(SavedName, FileMode.Create, FileAccess.Write)
+            Using fs As New System.IO.FileStream(SavedName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
                 book.Write(fs)
             End Using
         End Sub
@@ -96,9 +93,9 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Worksheet
         Friend ReadOnly Workbook As Workbook
-        Friend ReadOnly Sheet As ISheet
+        Friend ReadOnly Sheet As NPOI.SS.UserModel.ISheet
 
-        Friend Sub New(wb As Workbook, sheet As ISheet)
+        Friend Sub New(wb As Workbook, sheet As NPOI.SS.UserModel.ISheet)
             Workbook = wb
             Me.Sheet = sheet
         End Sub
@@ -137,7 +134,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' The last cell of the used range: its last row and last column (1, 1 for an empty sheet).
         Public Function SpecialCells(Type As XlCellType) As Range
             Dim lastCol As Integer = 1
-            For Each sheetRow As IRow In ws.Sheet
+            For Each sheetRow As NPOI.SS.UserModel.IRow In ws.Sheet
                 If sheetRow.LastCellNum > lastCol Then lastCol = sheetRow.LastCellNum
             Next
             Return New Range(ws, ws.Sheet.LastRowNum + 1, lastCol)
@@ -149,33 +146,33 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Property Value As Object
             Get
-                Dim sheetRow As IRow = ws.Sheet.GetRow(Row - 1)
-                Dim cell As ICell = If(sheetRow Is Nothing, Nothing, sheetRow.GetCell(col - 1))
+                Dim sheetRow As NPOI.SS.UserModel.IRow = ws.Sheet.GetRow(Row - 1)
+                Dim cell As NPOI.SS.UserModel.ICell = If(sheetRow Is Nothing, Nothing, sheetRow.GetCell(col - 1))
                 If cell Is Nothing Then Return Nothing
-                Dim kind As CellType = cell.CellType
-                If kind = CellType.Formula Then kind = cell.CachedFormulaResultType
+                Dim kind As NPOI.SS.UserModel.CellType = cell.CellType
+                If kind = NPOI.SS.UserModel.CellType.Formula Then kind = cell.CachedFormulaResultType
                 Select Case kind
-                    Case CellType.Numeric : Return cell.NumericCellValue
-                    Case CellType.String : Return cell.StringCellValue
-                    Case CellType.Boolean : Return cell.BooleanCellValue
+                    Case NPOI.SS.UserModel.CellType.Numeric : Return cell.NumericCellValue
+                    Case NPOI.SS.UserModel.CellType.String : Return cell.StringCellValue
+                    Case NPOI.SS.UserModel.CellType.Boolean : Return cell.BooleanCellValue
                     Case Else : Return Nothing
                 End Select
             End Get
             Set(value As Object)
-                Dim sheetRow As IRow = ws.Sheet.GetRow(Row - 1)
+                Dim sheetRow As NPOI.SS.UserModel.IRow = ws.Sheet.GetRow(Row - 1)
                 ' As in Excel, "" leaves the cell empty.
                 If "".Equals(value) Then value = Nothing
                 If sheetRow Is Nothing Then
                     If value Is Nothing Then Return
                     sheetRow = ws.Sheet.CreateRow(Row - 1)
                 End If
-                Dim cell As ICell = sheetRow.GetCell(col - 1)
+                Dim cell As NPOI.SS.UserModel.ICell = sheetRow.GetCell(col - 1)
                 If cell Is Nothing Then
                     If value Is Nothing Then Return
                     cell = sheetRow.CreateCell(col - 1)
                 End If
                 ' A value put in replaces a formula; Nothing clears the cell but keeps its format.
-                cell.SetCellType(CellType.Blank)
+                cell.SetCellType(NPOI.SS.UserModel.CellType.Blank)
                 If TypeOf value Is String Then
                     cell.SetCellValue(CStr(value))
                 ElseIf TypeOf value Is Boolean Then

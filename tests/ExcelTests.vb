@@ -1,5 +1,3 @@
-Imports NPOI.HSSF.UserModel
-
 Public Class ExcelTests
     ''' <summary>Writes a workbook whose first sheet holds the rows given, one string per cell.</summary>
     Private Shared Function Book(ByVal name As String, ParamArray rows() As String) As String
