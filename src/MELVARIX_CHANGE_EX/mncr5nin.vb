@@ -58,7 +58,7 @@ Module mncr5nin
 
                 ' A record without ';' is joined with only one following line, so a record may
                 ' span at most two lines.
-                If parts(i).Contains(";") = False Then
+                If parts(i).Contains(";") = False And Not EOF(1) Then
 
                     parts(i) = parts(i) + LineInput(1)
 

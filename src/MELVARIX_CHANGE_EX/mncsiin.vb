@@ -123,6 +123,7 @@ LOOPFW2:
         End If
         ' Parts-only mode stops here and leaves the net lines unread.
         If partsout = 1 Then
+            tempp(0) = CStr((q1) - 1)
             FileClose(1)
             Exit Sub
         End If

@@ -111,9 +111,9 @@ Module mnfutin
 
             Next j
 
-            ' The record is emitted at the end of the line that set slot 1. It uses whatever slots
-            ' 2 and 3 hold then, and they are never cleared, so they must be read before it.
-            If (pintemp(1) <> "") Then
+            ' The record is emitted at the end of the DATA,4 line that sets slot 3 and ends the
+            ' part, so slots 1 and 2 must be read before it.
+            If (pintemp(3) <> "") Then
                 If (revprt = 1) Then
                     ptsoutr(pintemp, tempstr)
                 Else
@@ -121,7 +121,7 @@ Module mnfutin
                 End If
                 tempp(x) = tempstr
                 x = x + 1
-                pintemp(1) = ""
+                pintemp(3) = ""
             End If
         Loop
         FileClose(1)

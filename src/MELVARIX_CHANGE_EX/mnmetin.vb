@@ -54,7 +54,7 @@ Module mnmetin
                     stempu(3) = t1
                     t1 = ""
                     k1 = ""
-                ElseIf k1 = " " And Not t1 = "" And Not stempu(2) = "" And Not stempu(3) = "" Then
+                ElseIf (k1 = " " Or k1 = "") And Not t1 = "" And Not stempu(2) = "" And Not stempu(3) = "" Then
                     stempu(1) = t1
                     t1 = ""
                     k1 = ""

@@ -42,8 +42,8 @@ Module mnsfxout
 
             Call mpts1in.pts1in(netpart, tempp(k))
             ' Field 3 is left empty; nsfxin joins fields 3 and 4, so it reads back just
-            ' netpart(2).
-            textall = textall & toprht & "'" & netpart(2) & "'" & toprht & "'" & netpart(1) & "'" & toprht & "''" & toprht & "'" & netpart(2) & "'"
+            ' netpart(3).
+            textall = textall & toprht & "'" & netpart(2) & "'" & toprht & "'" & netpart(1) & "'" & toprht & "''" & toprht & "'" & netpart(3) & "'"
             For i = 1 To 18
                 textall = textall & toprht & "''"
             Next

@@ -82,11 +82,12 @@ Module mnty03in
             Loop
             ''*STORE LAST NET ONCE EOF - 1*
             tpt(1) = i - 2 'IF NOT FIRST NET THEN STORE PREVIOUS STRINGS
-            ' The last block is stored with no blank-line check, so a file ending in a blank line,
-            ' or an empty file, adds one net with an empty name and no points.
-            ntsout(tpt, ntstring) 'SEND TO NTSOUT
-            tempn(ic) = ntstring 'STORE IN TEMPN
-            ic = ic + 1
+            ' A blank line has already stored the last block, and formloop is then 0.
+            If formloop = 1 Then
+                ntsout(tpt, ntstring) 'SEND TO NTSOUT
+                tempn(ic) = ntstring 'STORE IN TEMPN
+                ic = ic + 1
+            End If
             FileClose(1)
             tempn(0) = ic - 1
             Array.Clear(tpt, 0, tpt.Length)

@@ -1,0 +1,188 @@
+Imports System.IO
+
+''' <summary>
+''' Every net format: each reader of netr on a small sample in tests/data/formats, each writer of
+''' netw on a small net read back by the reader of its format, and yosoku on the samples.
+''' </summary>
+Public Class NetFormatTests
+    Shared ReadOnly Dir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../data/formats/")
+    ' The net every sample holds: R1 (R0603, 10K) and U1 (SO14, 74HC00) on three nets.
+    Const Nets = "GND:R1.2,U1.7 N1:U1.1,U1.2,U1.3 VCC:R1.1,U1.14"
+    Const Parts = "R1=R0603/10K U1=SO14/74HC00"
+
+    Sub New()
+        Dim b = ""
+        netsetFile(b)
+        File.WriteAllText("/TS_SOFT/SYS/NETSET.CFG", b)
+        ' The power / GND grid of the net conversion screen, which CCF and CR(NDF) fill.
+        Dim g = My.MyProject.Forms.Fmain.DataGridView3
+        If g.ColumnCount = 0 Then g.ColumnCount = 2
+        Dim pw(50) As String, gd(50) As String
+        pw(1) = "VCC" : gd(1) = "GND"
+        PowerIn(pw, gd)
+    End Sub
+
+    ''' <summary>Nets as NAME:pins and parts as REF=field1/field3, sorted; rev swaps fields 1 and 3.</summary>
+    Shared Function Norm(t() As String, nets As Boolean, Optional rev As Boolean = False) As String
+        Dim r As New List(Of String), f(50000) As String
+        For i = 1 To Val(t(0))
+            If nets Then
+                ts1net(f, t(i))
+                r.Add(f(0) & ":" & String.Join(",", f.Skip(2).Take(CInt(f(1))).OrderBy(Function(p) p)))
+            Else
+                pts1in(f, t(i))
+                r.Add(f(2) & "=" & f(If(rev, 3, 1)) & "/" & f(If(rev, 1, 3)))
+            End If
+        Next
+        r.Sort()
+        Return String.Join(" ", r)
+    End Function
+
+    ''' <summary>
+    ''' Reads as the net conversion does (partsout 0) and as the parts list does (partsout 1,
+    ''' part fields 1 and 3 reversed); fpname is the parts file only MM-COLMO reads.
+    ''' </summary>
+    Shared Sub Read(file As String, format As String, fpname As String, parts As String, nets As String)
+        For pass = 0 To 1
+            Dim tp(100000) As String, tn(50000) As String, log = ""
+            CloseMessages(Sub() netr(file, format, fpname, pass, tp, tn, pass, log, "parts"))
+            Assert.Equal(parts, Norm(tp, False, pass = 1))
+            If pass = 0 Then Assert.Equal(nets, Norm(tn, True))
+        Next
+    End Sub
+
+    <Theory>
+    <InlineData("ACCEL", "accel.net", Parts, True)>
+    <InlineData("ALLEGRO", "allegro.net", Parts)>
+    <InlineData("Telesis", "telesis.net", Parts, True)>
+    <InlineData("CADIX XID", "sfx.net", "R1=R0603/10K U1=SO14/74HC00")>
+    <InlineData("OHM-3", "sfx.net", "R1=R0603/10K U1=SO14/74HC00")>
+    <InlineData("SFX", "sfx.net", "R1=R0603/10K U1=SO14/74HC00")>
+    <InlineData("CADLUS-ONE(Reverse Net)", "cadlusone.net", "")>
+    <InlineData("CADLUS-PC(Reverse Net)", "cadluspc.net", "")>
+    <InlineData("CADVANCE", "cadvance.net", "R1=R0603/10K U1=SO14/74HC00", True)>
+    <InlineData("CR2000", "cr2000.net", "")>
+    <InlineData("CCF", "ccf.net", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("CR(NDF)", "crndf.net", Parts)>
+    <InlineData("CSi", "csi.net", Parts)>
+    <InlineData("CSi_Ver5", "csi5.net", "R1=10K/10K U1=74HC00/74HC00")>
+    <InlineData("CSi_Ver5 PARTS", "csi5parts.net", "R1=R0603/10K/// U1=SO14/74HC00///", False, "")>
+    <InlineData("DesignSpark PCB", "dsp.net", "", True)>
+    <InlineData("DesignSpark1", "dsp1.net", "")>
+    <InlineData("DREAM CAD", "dream.net", Parts, True)>
+    <InlineData("EAGLE", "eagle.net", "", True)>
+    <InlineData("Expedition PCB", "exp.net", "R1=R0603/ U1=SO14/")>
+    <InlineData("FUTURE(PIN)", "futpin.net", Parts)>
+    <InlineData("FUTURE(NETC)", "futnetc.net", Parts)>
+    <InlineData("ICAD", "icad.net", Parts, True)>
+    <InlineData("INTERGRA", "intergra.net", "R1=10K/10K U1=74HC00/74HC00", True)>
+    <InlineData("Kicad(Pcbnew)", "kicad.net", "R1=10K/10K U1=74HC00/74HC00")>
+    <InlineData("MM-COLMO_NEO & MM2", "mmc.net", Parts, True)>
+    <InlineData("MENTOR", "mentor.net", "R1=R0603/10K U1=SO14/74HC00")>
+    <InlineData("MYPCB", "mypcb.net", "R1=R0603/R0603 U1=SO14/SO14", True)>
+    <InlineData("PADS2000", "pads2000.net", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("PADSPCB & LAYOUT & LOGIC", "padspcb.net", "R1=10K/10K U1=74HC00/74HC00")>
+    <InlineData("PADS-POWERPCBV9", "pads9.net", "R1=R0603/R0603 U1=SO14/SO14", True)>
+    <InlineData("PADSPERFORM", "padsperform.net", "")>
+    <InlineData("Pcad(nlt)", "pcadnlt.net", "R1=R0603/ U1=SO14/", True)>
+    <InlineData("Pcad(wrl)", "pcadwrl.net", "", True)>
+    <InlineData("PCB EXPERT", "pcbexpert.net", "", True)>
+    <InlineData("POWER-VIEW", "powerview.net", "", True)>
+    <InlineData("PROTEL", "protel.net", Parts)>
+    <InlineData("PROTEL2", "protel2.net", "R1=10K/R0603 U1=74HC00/SO14")>
+    <InlineData("PULSONIX", "pulsonix.net", "")>
+    <InlineData("START", "start.net", "", True)>
+    <InlineData("START TXT", "starttxt.net", "", True)>
+    <InlineData("TANGO", "tango.net", Parts)>
+    <InlineData("Viewlogic", "viewlogic.net", Parts)>
+    <InlineData("WACOM SIMPLE NET", "wacom.net", "", True)>
+    <InlineData("TYPE01", "type01.net", "")>
+    <InlineData("TYPE02", "type02.net", "")>
+    <InlineData("TYPE03", "type03.net", "")>
+    <InlineData("OrCAD(VHDL)", "vhdl.vhd", "R1=10K/10K U1=74HC00/74HC00")>
+    <InlineData("Or-CAD BOMLIST", "orcadbom.txt", "R1=10K/ U1=74HC00/", True, "")>
+    <InlineData("TEMP", "type03.net", "", False, "")>
+    Public Sub ReaderGivesTheNetItsFileHolds(format As String, file As String, parts As String, Optional guessed As Boolean = False, Optional nets As String = Nets)
+        Dim g = My.MyProject.Forms.Fmain.DataGridView3
+        g.Rows.Clear()
+        Read(Dir & file, format, Dir & "mmc.prt", parts, nets)
+        ' CCF and CR(NDF) put their power and ground nets into the grid.
+        If format = "CCF" Or format = "CR(NDF)" Then Assert.Equal("VCC GND", g(0, 0).Value & " " & g(1, 0).Value)
+        Dim cand(100) As String, n As Integer
+        yosoku(Dir & file, cand, n)
+        If guessed Then Assert.Contains(format, cand.Take(n))
+    End Sub
+
+    ''' <summary>
+    ''' Writes the net through netw, with VCC and GND as the power and ground nets of the grid, and
+    ''' reads the file back with the reader of its format (the writer's name unless given).
+    ''' </summary>
+    <Theory>
+    <InlineData("ACCEL", Parts)>
+    <InlineData("ALLEGRO", Parts)>
+    <InlineData("Telesis", Parts)>
+    <InlineData("CADIX XID", Parts)>
+    <InlineData("OHM-3", Parts)>
+    <InlineData("SFX", Parts)>
+    <InlineData("CADVANCE", "R1=R0603/ U1=SO14/")>
+    <InlineData("CR2000", "")>
+    <InlineData("CR3000", "R1=R0603/R0603 U1=SO14/SO14", "CCF")>
+    <InlineData("CCF", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("D2 CAD", "", "CCF")>
+    <InlineData("CR(NDF)", Parts)>
+    <InlineData("CSi", "R1=R0603/ U1=SO14/")>
+    <InlineData("CSi_Ver5", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("DesignSpark PCB", "")>
+    <InlineData("DREAM CAD", Parts)>
+    <InlineData("EAGLE", "")>
+    <InlineData("Expedition PCB", "R1=R0603/ U1=SO14/")>
+    <InlineData("ICAD", Parts)>
+    <InlineData("MM-COLMO_NEO & MM2", Parts)>
+    <InlineData("MENTOR", Parts)>
+    <InlineData("MENTOR(EE2007)", Parts, "MENTOR")>
+    <InlineData("MYPCB", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("PADS2000", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("PADSPCB", "R1=R0603/R0603 U1=SO14/SO14", "PADSPCB & LAYOUT & LOGIC")>
+    <InlineData("PADSLAYOUT", "R1=R0603/R0603 U1=SO14/SO14", "PADSPCB & LAYOUT & LOGIC")>
+    <InlineData("Pcad(nlt)", "R1=R0603/ U1=SO14/")>
+    <InlineData("Pcad(wrl)", "")>
+    <InlineData("PCB EXPERT", "")>
+    <InlineData("POWER-VIEW", "")>
+    <InlineData("PROTEL", Parts)>
+    <InlineData("PULSONIX", "")>
+    <InlineData("START", "")>
+    <InlineData("TANGO", Parts)>
+    <InlineData("Viewlogic", Parts)>
+    <InlineData("WACOM SIMPLE NET", "")>
+    Public Sub WriterWritesTheNetItIsGiven(format As String, parts As String, Optional reader As String = Nothing)
+        Dim tp(100000) As String, tn(50000) As String, f = "/TS_SOFT/DATA/netw.net"
+        Dim p = {"2", "R0603; R1; 10K; ; ; ; ; ; ; ; ; ; ; ", "SO14; U1; 74HC00; ; ; ; ; ; ; ; ; ; ; "}
+        Dim n = {"3", "GND; 2: R1.2, U1.7, ", "VCC; 2: R1.1, U1.14, ", "N1; 3: U1.1, U1.2, U1.3, "}
+        p.CopyTo(tp, 0) : n.CopyTo(tn, 0) : File.Delete(f)
+        CloseMessages(Sub() netw(f, format, "", tp, tn))
+        Read(f, If(reader, format), "/TS_SOFT/DATA/netw.PRT", parts, Nets)
+        If format = "CCF" Then Assert.Matches("GROUND {\s+GND:[^}]+}\s+POWER {\s+VCC:", IO.File.ReadAllText(f))
+    End Sub
+
+    ''' <summary>
+    ''' An Excel part list: value in column 1, references in column 2 from row 1. "Excel Data1"
+    ''' gives a row without a value the value of the row before.
+    ''' </summary>
+    <Fact>
+    Public Sub ExcelPartListGivesEachReferenceItsValue()
+        Dim b As New NPOI.HSSF.UserModel.HSSFWorkbook, s = b.CreateSheet("S"), f = "/TS_SOFT/DATA/parts.xls"
+        For r = 0 To 2
+            s.CreateRow(r).CreateCell(0).SetCellValue({"10K", "", "74HC00"}(r))
+            s.GetRow(r).CreateCell(1).SetCellValue({"R1", "R2", "U1"}(r))
+        Next
+        Using o = IO.File.Create(f) : b.Write(o) : End Using
+        With My.MyProject.Forms.Form1
+            .texcel1.Text = "1" : .texcel2.Text = "2" : .texcel3.Text = "2" : .texcel4.Text = "1"
+        End With
+        For Each c In {"Excel Data|R1=10K/ R2=/ U1=74HC00/", "Excel Data1|R1=10K/ R2=10K/ U1=74HC00/"}
+            Dim tp(100000) As String, tn(50000) As String, log = ""
+            netr(f, c.Split("|"c)(0), "", 1, tp, tn, 0, log, "parts")
+            Assert.Equal(c.Split("|"c)(1), Norm(tp, False))
+        Next
+    End Sub
+End Class
