@@ -157,10 +157,12 @@ Public Class NetFormatTests
     Public Sub WriterWritesTheNetItIsGiven(format As String, parts As String, Optional reader As String = Nothing)
         Dim tp(100000) As String, tn(50000) As String, f = "/TS_SOFT/DATA/netw.net"
         Dim p = {"2", "R0603; R1; 10K; ; ; ; ; ; ; ; ; ; ; ", "SO14; U1; 74HC00; ; ; ; ; ; ; ; ; ; ; "}
-        Dim n = {"3", "GND; 2: R1.2, U1.7, ", "VCC; 2: R1.1, U1.14, ", "N1; 3: U1.1, U1.2, U1.3, "}
+        ' A fourth net with the longest name the default length check passes and pins enough to wrap.
+        Dim bus = String.Join(",", Enumerable.Range(21, 10).Select(Function(k) "U1." & k))
+        Dim n = {"4", "GND; 2: R1.2, U1.7, ", "VCC; 2: R1.1, U1.14, ", "N1; 3: U1.1, U1.2, U1.3, ", "LONG_NAME_OF_20CHARS; 10: " & bus & ","}
         p.CopyTo(tp, 0) : n.CopyTo(tn, 0) : File.Delete(f)
         CloseMessages(Sub() netw(f, format, "", tp, tn))
-        Read(f, If(reader, format), "/TS_SOFT/DATA/netw.PRT", parts, Nets)
+        Read(f, If(reader, format), "/TS_SOFT/DATA/netw.PRT", parts, Nets.Replace(" N1", " LONG_NAME_OF_20CHARS:" & bus & " N1"))
         If format = "CCF" Then Assert.Matches("GROUND {\s+GND:[^}]+}\s+POWER {\s+VCC:", IO.File.ReadAllText(f))
     End Sub
 

@@ -25,8 +25,8 @@ Module mneagout
             lent = Len(tempp2(0))
             temp80 = temp80 + tempp2(0)
             ' The loop adds pad+1 spaces, so a name and its spaces fill 9 columns; for example,
-            ' "GND" gets 6. Names of 9 or more characters get no space.
-            pad = 8 - lent
+            ' "GND" gets 6. Names of 9 or more characters get one space.
+            pad = Math.Max(8 - lent, 0)
             For pcntr = 0 To pad
                 temp80 = temp80 + " "
             Next pcntr

@@ -119,7 +119,7 @@ LEND:
                 Do Until EOF(1)
 Ns1:                temp2 = ""
                     temp = LineInput(1)     ' 1ラインを読み込む
-                    temp = UCase(temp)
+                    temp = RTrim(UCase(temp))
                     ' A blank line ends net reading just as $END does.
                     If temp = "$END" Or temp = "" Then
                         GoTo NTSEND
