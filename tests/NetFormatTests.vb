@@ -161,6 +161,8 @@ Public Class NetFormatTests
         Dim bus = String.Join(",", Enumerable.Range(21, 10).Select(Function(k) "U1." & k))
         Dim n = {"4", "GND; 2: R1.2, U1.7, ", "VCC; 2: R1.1, U1.14, ", "N1; 3: U1.1, U1.2, U1.3, ", "LONG_NAME_OF_20CHARS; 10: " & bus & ","}
         p.CopyTo(tp, 0) : n.CopyTo(tn, 0) : File.Delete(f)
+        ' The input format's name, which some writers print in their header.
+        My.MyProject.Forms.Fmain.ComboBox1.Text = "MM-COLMO_NEO & MM2"
         CloseMessages(Sub() netw(f, format, "", tp, tn))
         Read(f, If(reader, format), "/TS_SOFT/DATA/netw.PRT", parts, Nets.Replace(" N1", " LONG_NAME_OF_20CHARS:" & bus & " N1"))
         If format = "CCF" Then Assert.Matches("GROUND {\s+GND:[^}]+}\s+POWER {\s+VCC:", IO.File.ReadAllText(f))
@@ -186,5 +188,21 @@ Public Class NetFormatTests
             netr(f, c.Split("|"c)(0), "", 1, tp, tn, 0, log, "parts")
             Assert.Equal(c.Split("|"c)(1), Norm(tp, False))
         Next
+    End Sub
+
+    ''' <summary>
+    ''' A file in another format is refused as a mismatch before any check; no format chosen is
+    ''' refused by netr and by netw.
+    ''' </summary>
+    <Fact>
+    Public Sub WrongOrNoFormatIsRefused()
+        Dim tp(100000) As String, tn(50000) As String, log = ""
+        Assert.Equal({"ネットフォーマットが一致しません。", "ネットフォーマットを指定して下さい。", "変換ファイルのネットフォーマットを指定して下さい。"},
+                     CloseMessages(Sub()
+                                       netr(Dir & "eagle.net", "PADS2000", "", 0, tp, tn, 0, log, "parts")
+                                       netr(Dir & "eagle.net", "", "", 0, tp, tn, 0, log, "parts")
+                                       netw("/TS_SOFT/DATA/x.net", "", "", tp, tn)
+                                   End Sub))
+        Assert.Equal("", log)
     End Sub
 End Class
