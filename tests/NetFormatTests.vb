@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Every net format: each reader of netr on a small sample in tests/data/formats, each writer of
 ''' netw on a small net read back by the reader of its format, and yosoku on the samples.
@@ -16,7 +14,6 @@ Public Class NetFormatTests
         File.WriteAllText("/TS_SOFT/SYS/NETSET.CFG", b)
         ' The power / GND grid of the net conversion screen, which CCF and CR(NDF) fill.
         Dim g = My.MyProject.Forms.Fmain.DataGridView3
-        If g.ColumnCount = 0 Then g.ColumnCount = 2
         Dim pw(50) As String, gd(50) As String
         pw(1) = "VCC" : gd(1) = "GND"
         PowerIn(pw, gd)
