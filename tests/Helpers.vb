@@ -39,4 +39,23 @@ Module Helpers
             End If
         Next
     End Sub
+
+    ''' <summary>Like CloseMessages, but answers はい (Yes) to each message box.</summary>
+    Public Function AnswerYes(ByVal job As Action) As List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        Dim texts As New List(Of String)
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                                   texts.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                   f.DialogResult = DialogResult.Yes
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Stop()
+        End Try
+        Return texts
+    End Function
 End Module

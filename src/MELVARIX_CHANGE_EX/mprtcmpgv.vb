@@ -58,8 +58,8 @@ Module mprtcmpgv
 
                 Call pts1in(data3, ref5(i2))
 
-                ' Records pair by field 2. A differing field 1 is stored as field 2, new field 1,
-                ' old field 1.
+                ' Records pair by field 2. A differing field 1 is stored as field 2, old field 1,
+                ' new field 1.
                 If (data2(2) = data3(2)) Then
                     If (data2(1) <> data3(1)) Then
                         ref1(cnt_k) = data2(2) & "," & data3(1) & "," & data2(1) & ","
