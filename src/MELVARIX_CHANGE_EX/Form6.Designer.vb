@@ -65,6 +65,7 @@ Partial Class Form6
         '
         'Column1
         '
+        Me.Column1.FillWeight = 30.0!
         Me.Column1.HeaderText = "No"
         Me.Column1.Name = "Column1"
         '
@@ -106,6 +107,7 @@ Partial Class Form6
         '
         'Column5
         '
+        Me.Column5.FillWeight = 30.0!
         Me.Column5.HeaderText = "No"
         Me.Column5.Name = "Column5"
         '
@@ -142,6 +144,7 @@ Partial Class Form6
         '
         'Column8
         '
+        Me.Column8.FillWeight = 30.0!
         Me.Column8.HeaderText = "No"
         Me.Column8.Name = "Column8"
         '

@@ -32,7 +32,7 @@ Partial Class Form5
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(300, 18)
         Me.Label1.TabIndex = 0
-        Me.Label1.Text = "入力ファイルのフォーマットを選択してください。"
+        Me.Label1.Text = "入力ファイルのフォーマットをダブルクリックで選択してください。"
         '
         'DataGridView1
         '

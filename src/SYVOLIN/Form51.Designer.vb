@@ -32,7 +32,7 @@ Partial Class Form51
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(300, 18)
         Me.Label1.TabIndex = 0
-        Me.Label1.Text = "新ネットのフォーマットを選択してください。"
+        Me.Label1.Text = "新ネットのフォーマットをダブルクリックで選択してください。"
         '
         'DataGridView1
         '

@@ -32,7 +32,7 @@ Partial Class Form52
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(300, 18)
         Me.Label1.TabIndex = 0
-        Me.Label1.Text = "旧ネットのフォーマットを選択してください。"
+        Me.Label1.Text = "旧ネットのフォーマットをダブルクリックで選択してください。"
         '
         'DataGridView1
         '
