@@ -46,8 +46,8 @@ Public Class ScreenTests
         c.DataGridView1.Rows.Add("顧客B")
         c.DataGridView1.Rows.Add("顧客A")
         c.DataGridView1.CurrentCell = c.DataGridView1(0, 1)
-        Assert.Equal({"顧客Bを削除しますか？"}, AnswerYes(Sub() c.Button2.PerformClick()))
-        Assert.Equal({"保存してよろしいですか？"}, AnswerYes(Sub() c.Button1.PerformClick()))
+        Assert.Equal({"顧客Bを削除しますか？"}, CloseMessages(Sub() c.Button2.PerformClick(), DialogResult.Yes))
+        Assert.Equal({"保存してよろしいですか？"}, CloseMessages(Sub() c.Button1.PerformClick(), DialogResult.Yes))
         c.Close()
         Assert.Equal("マスター," & vbCrLf & "顧客A," & vbCrLf & vbCrLf, IO.File.ReadAllText(f.TextBox1.Text & "/KOKYAKU.TXT"))
         Assert.Equal(0, New IO.FileInfo(f.TextBox1.Text & "/顧客A.TXT").Length)
@@ -57,7 +57,7 @@ Public Class ScreenTests
                                Dim e = Application.OpenForms.OfType(Of Form2)().Single()
                                e.ComboBox1.SelectedItem = "顧客A"
                                e.DataGridView1.Rows.Add("抵抗", "R0603")
-                               AnswerYes(Sub() e.Button1.PerformClick())
+                               CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes)
                                e.Close()
                            End Sub
         t.Start()
