@@ -24,6 +24,7 @@ Public Class ExcelTests
         f.TextStartRow.Text = startRow
         f.Button4.PerformClick()
         Compare = f.Text4.Text
+        f.Button9.PerformClick()
         f.Close()
     End Function
 
@@ -34,6 +35,9 @@ Public Class ExcelTests
         Assert.Contains("２の異なる箇所;    x , ", t)
         Assert.Contains("＜比較ファイル2に存在しない比較ファイル1の行＞" & vbCrLf & vbCrLf & "行　　　　　　; 　3" & vbCrLf & "e/f/_/", t)
         Assert.Contains("エラー総数      2件", t)
+        ' 比較結果 saved the report and handed it to Notepad (the stand-in on PATH logs it).
+        Assert.Equal(t & vbCrLf, IO.File.ReadAllText("/TS_SOFT/DATA/cmp.txt"))
+        Assert.True(Threading.SpinWait.SpinUntil(Function() IO.File.Exists("/tmp/notepad.log") AndAlso IO.File.ReadAllText("/tmp/notepad.log").Contains(t), 5000))
     End Sub
 
     ' By the key column: rows paired by key wherever they stand, rows missing on either side listed, blank keys left out.

@@ -12,13 +12,17 @@ Module Helpers
         Registry.CurrentUser.DeleteSubKeyTree("software\LANVIREX\NETCHANGEEX", False)
     End Sub
 
-    ''' <summary>Runs the job, answers every message box it shows and returns their texts.</summary>
+    ''' <summary>
+    ''' Runs the job, answers every message box and closes every file or folder dialog it shows;
+    ''' returns their texts (a dialog's title).
+    ''' </summary>
     Public Function CloseMessages(ByVal job As Action, Optional ByVal answer As DialogResult = DialogResult.Cancel) As List(Of String)
         Dim t As New Timer With {.Interval = 50}
         Dim texts As New List(Of String)
         AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-                                   texts.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" Or x.GetType().Name = "DialogForm").ToList()
+                                   Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                   texts.Add(If(text Is Nothing, f.Text, text.GetValue(f)))
                                    f.DialogResult = answer
                                Next
                            End Sub

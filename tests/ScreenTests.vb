@@ -1,4 +1,4 @@
-''' <summary>Form1's screens: format chooser, customer list (Form3 → Form2), parts comparison (Form6).</summary>
+''' <summary>Form1's screens: data folder, format chooser, customer list (Form3 → Form2), parts comparison (Form6).</summary>
 Public Class ScreenTests
     Private Function OpenForm1() As Form1
         ResetRegistry()
@@ -10,6 +10,32 @@ Public Class ScreenTests
 
     Private Shared Sub Choose(ByVal chooser As Form, ByVal row As Integer)
         chooser.GetType().GetMethod("DataGridView1_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chooser, {Nothing, New DataGridViewCellEventArgs(0, row)})
+    End Sub
+
+    <Fact>
+    Public Sub DataFolderIsMadeAndKeptInNetchgCfg()
+        Dim cfg = "/LANVIREX/SYS/NETCHG.CFG"
+        ResetRegistry()
+        IO.File.Copy(Application.StartupPath & "/DATA/NETCHG.CFG", cfg, True)
+        IO.File.Delete("/LANVIREX/SYS/KOKYAKU.TXT")
+        CloseMessages(Sub() My.MyProject.Forms.fmenu.Show())
+        My.MyProject.Forms.Form1 = Nothing
+        Dim f = My.MyProject.Forms.Form1
+        ' Without M_SETPATH the SYS folder becomes the data folder, with a new customer list.
+        Assert.Equal({"顧客情報ファイルがありません。新規に顧客情報ファイルを作成いたします。"}, CloseMessages(Sub() f.Show()))
+        Assert.Equal("マスター," & vbCrLf, IO.File.ReadAllText("/LANVIREX/SYS/KOKYAKU.TXT"))
+        Assert.True(IO.File.Exists("/LANVIREX/SYS/マスター.TXT"))
+        ' 参照 cancelled: no folder, so nothing is made.
+        Assert.Equal({"Browse For Folder", "顧客情報ファイルがありません。新規に顧客情報ファイルを作成いたします。", "データベース保管場所を指定して下さい。"}, CloseMessages(Sub() f.Button8.PerformClick()))
+        f.TextBox1.Text = "/tmp/data"
+        f.TextBox2.Text = "PRT"
+        f.Close()
+        Assert.Equal("M_SETPATH,/tmp/data|M_KAKUTYOU,PRT|S_NAMECO,|S_STAFF,|S_MAIL,|S_USB,||", IO.File.ReadAllText(cfg).Replace(vbCrLf, "|"))
+        f = My.MyProject.Forms.Form1
+        Assert.Empty(CloseMessages(Sub() f.Show()))
+        Assert.Equal({"/tmp/data", "PRT"}, {f.TextBox1.Text, f.TextBox2.Text})
+        f.Close()
+        IO.File.Copy(Application.StartupPath & "/DATA/NETCHG.CFG", cfg, True)
     End Sub
 
     <Fact>
