@@ -16,9 +16,9 @@ Public Class ScreenTests
     Public Sub DataFolderIsMadeAndKeptInNetchgCfg()
         Dim cfg = "/LANVIREX/SYS/NETCHG.CFG"
         ResetRegistry()
+        CloseMessages(Sub() My.MyProject.Forms.fmenu.Show())
         IO.File.Copy(Application.StartupPath & "/DATA/NETCHG.CFG", cfg, True)
         IO.File.Delete("/LANVIREX/SYS/KOKYAKU.TXT")
-        CloseMessages(Sub() My.MyProject.Forms.fmenu.Show())
         My.MyProject.Forms.Form1 = Nothing
         Dim f = My.MyProject.Forms.Form1
         ' Without M_SETPATH the SYS folder becomes the data folder, with a new customer list.
