@@ -34,9 +34,16 @@ Public Class LicenceTests
     Public Sub TrialTurnsMenuOn()
         Dim m = Start()
         Assert.False(MenuOn(m))
-        My.MyProject.Forms.Flicense.Button3.PerformClick()
+        Dim f = My.MyProject.Forms.Flicense
+        f.TextBox3.Text = "会社"
+        f.TextBox5.Text = "a@b.example"
+        f.Button3.PerformClick()
         Assert.True(MenuOn(m))
-        Assert.False(My.MyProject.Forms.Flicense.Visible)
+        Assert.False(f.Visible)
+        ' The contact fields are kept in NETCHG.CFG and shown again.
+        Assert.Contains("S_NAMECO,会社" & vbCrLf & "S_STAFF," & vbCrLf & "S_MAIL,a@b.example" & vbCrLf, IO.File.ReadAllText("/LANVIREX/SYS/NETCHG.CFG"))
+        m.Button4.PerformClick()
+        Assert.Equal("会社", My.MyProject.Forms.Flicense.TextBox3.Text)
     End Sub
 
     <Fact>
