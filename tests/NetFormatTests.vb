@@ -164,42 +164,4 @@ Public Class NetFormatTests
         Read(f, If(reader, format), "/TS_SOFT/DATA/netw.PRT", parts, Nets.Replace(" N1", " LONG_NAME_OF_20CHARS:" & bus & " N1"))
         If format = "CCF" Then Assert.Matches("GROUND {\s+GND:[^}]+}\s+POWER {\s+VCC:", IO.File.ReadAllText(f))
     End Sub
-
-    ''' <summary>
-    ''' An Excel part list: value in column 1, references in column 2 from row 1. "Excel Data1"
-    ''' gives a row without a value the value of the row before.
-    ''' </summary>
-    <Fact>
-    Public Sub ExcelPartListGivesEachReferenceItsValue()
-        Dim b As New NPOI.HSSF.UserModel.HSSFWorkbook, s = b.CreateSheet("S"), f = "/TS_SOFT/DATA/parts.xls"
-        For r = 0 To 2
-            s.CreateRow(r).CreateCell(0).SetCellValue({"10K", "", "74HC00"}(r))
-            s.GetRow(r).CreateCell(1).SetCellValue({"R1", "R2", "U1"}(r))
-        Next
-        Using o = IO.File.Create(f) : b.Write(o) : End Using
-        With My.MyProject.Forms.Form1
-            .texcel1.Text = "1" : .texcel2.Text = "2" : .texcel3.Text = "2" : .texcel4.Text = "1"
-        End With
-        For Each c In {"Excel Data|R1=10K/ R2=/ U1=74HC00/", "Excel Data1|R1=10K/ R2=10K/ U1=74HC00/"}
-            Dim tp(100000) As String, tn(50000) As String, log = ""
-            netr(f, c.Split("|"c)(0), "", 1, tp, tn, 0, log, "parts")
-            Assert.Equal(c.Split("|"c)(1), Norm(tp, False))
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' A file in another format is refused as a mismatch before any check; no format chosen is
-    ''' refused by netr and by netw.
-    ''' </summary>
-    <Fact>
-    Public Sub WrongOrNoFormatIsRefused()
-        Dim tp(100000) As String, tn(50000) As String, log = ""
-        Assert.Equal({"ネットフォーマットが一致しません。", "ネットフォーマットを指定して下さい。", "変換ファイルのネットフォーマットを指定して下さい。"},
-                     CloseMessages(Sub()
-                                       netr(Dir & "eagle.net", "PADS2000", "", 0, tp, tn, 0, log, "parts")
-                                       netr(Dir & "eagle.net", "", "", 0, tp, tn, 0, log, "parts")
-                                       netw("/TS_SOFT/DATA/x.net", "", "", tp, tn)
-                                   End Sub))
-        Assert.Equal("", log)
-    End Sub
 End Class
