@@ -123,6 +123,9 @@ Public Class ExcelTests
         f.TextBox1.Text = IO.Path.GetTempPath()
         Assert.Equal({"情報保管フォルダー内に顧客情報が見つかりませんもう一度設定してください。"}, CloseMessages(Sub() f.Button6.PerformClick()))
         f.TextBox1.Text = ok
+        ' A net of another format: netr's message, then the check's own, and no workbook.
+        f.ComboBox1.Text = "CCF"
+        Assert.Equal({"ネットフォーマットが一致しません。", "ネットフォーマットが一致しません。"}, CloseMessages(Sub() f.Button6.PerformClick()))
         f.ComboBox1.Text = ""
         Assert.Equal({"変換ファイルフォーマットを指定してください。"}, CloseMessages(Sub() f.Button6.PerformClick()))
         f.ComboBox1.Text = "Excel Data"

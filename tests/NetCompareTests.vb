@@ -42,6 +42,13 @@ Public Class NetCompareTests
         Assert.Contains("完全一致しました。", f.TextBox3.Text)
         Assert.Contains("エラー情報は有りません。", IO.File.ReadAllText("/TS_SOFT/DATA/cmperrlog.txt"))
         Assert.Contains("部品は一致しました。", IO.File.ReadAllText("/TS_SOFT/DATA/cmpprt.txt"))
+
+        ' A net of another format stops the compare after netr's message: nothing shown or saved.
+        f.ComboBox2.Text = "PROTEL"
+        Assert.Equal({"ネットフォーマットが一致しません。"}, CloseMessages(Sub() f.Button3.PerformClick()))
+        Assert.False(My.MyProject.Forms.Form4.Visible)
+        Assert.Contains("完全一致しました。", f.TextBox3.Text)
+        Assert.Contains("完全一致しました。", IO.File.ReadAllText("/TS_SOFT/DATA/cmp.txt"))
         f.Close()
     End Sub
 

@@ -60,6 +60,7 @@ Public Class NetFormatTests
     <InlineData("CADVANCE", "cadvance.net", "R1=R0603/10K U1=SO14/74HC00", True)>
     <InlineData("CR2000", "cr2000.net", "")>
     <InlineData("CCF", "ccf.net", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("CR3000", "ccf.net", "R1=R0603/R0603 U1=SO14/SO14")>
     <InlineData("CR(NDF)", "crndf.net", Parts)>
     <InlineData("CSi", "csi.net", Parts)>
     <InlineData("CSi_Ver5", "csi5.net", "R1=10K/10K U1=74HC00/74HC00")>

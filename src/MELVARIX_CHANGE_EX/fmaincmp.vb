@@ -106,11 +106,20 @@ Public Class fmaincmp
             netin1 = Me.TextBox1.Text
             netin1data = Me.ComboBox1.Text
             netr(netin1, netin1data, "", 0, prt1, net1, 0, errOut, "cmp")
+            ' A net of another format leaves the net count empty; netr has already said so.
+            If net1(0) = "" Then
+                Form4.Hide()
+                Exit Sub
+            End If
             Form4.ProgressBar1.Value = 30
             Form4.Label1.Text = "ネット２処理中"
             netin1 = Me.TextBox2.Text
             netin1data = Me.ComboBox2.Text
             netr(netin1, netin1data, "", 0, prt2, net2, 0, errOut, "cmp")
+            If net2(0) = "" Then
+                Form4.Hide()
+                Exit Sub
+            End If
             Form4.ProgressBar1.Value = 50
             Form4.Label1.Text = "比較処理中"
             nameCmp(net1, net2, cmpOut, errOut, pnet, pi, errneti)

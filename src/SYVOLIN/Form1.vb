@@ -297,7 +297,7 @@ Public Class Form1
                 netout1 = Me.Textout.Text
                 devdata1 = ""
                 ' bddata and saifile hold up to 100001 entries each.
-                netr(netin1, netin1data, netout1, dRec, bddata, saifile, httpd, dev, "parts")
+                netr(netin1, netin1data, netout1, dRec, bddata, saifile, httpd, dev, "parts", devdata1)
 
                 If devdata1 = "bad" Then
                     Form4.Hide()
@@ -656,7 +656,7 @@ Public Class Form1
             ef = ""
             ' The new net goes into devdataz2 and saidata. An empty netout1 means no file is
             ' written.
-            netr(netin1, netin1data, netout1, sno, devdataz2, saidata, httpd, dev, "parts")
+            netr(netin1, netin1data, netout1, sno, devdataz2, saidata, httpd, dev, "parts", ef)
             If ef = "bad" Then
                 MsgBox("比較１のネットフォーマットが一致していません。もう一度フォーマットを確認してください。")
                 Form4.Hide()
@@ -671,7 +671,7 @@ Public Class Form1
                 netout1 = ""
                 ef = ""
                 ' The old net goes into devdataz1 and kyudata, with sno shared across both calls.
-                netr(netin1, netin1data, netout1, sno, devdataz1, kyudata, httpd, dev, "parts")
+                netr(netin1, netin1data, netout1, sno, devdataz1, kyudata, httpd, dev, "parts", ef)
                 If ef = "bad" Then
                     MsgBox("旧ネットのネットフォーマットが一致していません。もう一度フォーマットを確認してください。")
                     Form4.Hide()

@@ -428,7 +428,7 @@ Module mnetrw
     ''' </summary>
     Sub netr(ByRef fname As String, ByRef cname As String, ByRef fpname As String _
         , ByRef partsout As Integer, ByRef tempp() As String, ByRef tempn() As String, ByRef revprt As Integer _
-        , ByRef chalog As String, ByRef SoftType As String)
+        , ByRef chalog As String, ByRef SoftType As String, Optional ByRef fmt As String = "")
         Dim prname As String = ""
         Dim format As String
 
@@ -450,7 +450,7 @@ Module mnetrw
                 Call ncvain(fname, format, partsout, tempp, tempn, revprt)
             Case "CR2000"
                 Call ncr2in(fname, format, partsout, tempp, tempn, revprt)
-            Case "CCF"
+            Case "CCF", "CR3000"
                 Call ncr5in(fname, format, partsout, tempp, tempn, revprt)
             Case "CR(NDF)"
                 Call ncr5nin(fname, format, partsout, tempp, tempn, revprt)
@@ -549,8 +549,9 @@ Module mnetrw
                 Exit Sub
         End Select
 
-        ' A reader reports a mismatch through format = "bad". The checks and renaming are then
-        ' skipped and the lists are left as the reader left them.
+        ' A reader reports a mismatch through format = "bad", handed back in fmt. The checks and
+        ' renaming are then skipped and the lists are left as the reader left them.
+        fmt = format
         If format = "bad" Then
             MsgBox("ネットフォーマットが一致しません。")
             Exit Sub
