@@ -70,25 +70,38 @@ Public Class ScreenTests
         Assert.Same(f, c.Owner)
         Assert.Equal("マスター", c.DataGridView1(0, 0).Value)
         c.DataGridView1.Rows.Add("顧客B")
-        c.DataGridView1.Rows.Add("顧客A")
+        c.DataGridView1.Rows.Add("顧客A", "佐藤")
         c.DataGridView1.CurrentCell = c.DataGridView1(0, 1)
         Assert.Equal({"顧客Bを削除しますか？"}, CloseMessages(Sub() c.Button2.PerformClick(), DialogResult.Yes))
         Assert.Equal({"保存してよろしいですか？"}, CloseMessages(Sub() c.Button1.PerformClick(), DialogResult.Yes))
         c.Close()
-        Assert.Equal("マスター," & vbCrLf & "顧客A," & vbCrLf & vbCrLf, IO.File.ReadAllText(f.TextBox1.Text & "/KOKYAKU.TXT"))
+        Assert.Equal("マスター," & vbCrLf & "顧客A,佐藤" & vbCrLf & vbCrLf, IO.File.ReadAllText(f.TextBox1.Text & "/KOKYAKU.TXT"))
         Assert.Equal(0, New IO.FileInfo(f.TextBox1.Text & "/顧客A.TXT").Length)
-        Dim t As New Timer With {.Interval = 100}
+        f.Button4.PerformClick()
+        c = Application.OpenForms.OfType(Of Form3)().Single()
+        Assert.Equal("佐藤", c.DataGridView1(1, 1).Value)
+        c.Close()
+        ' Form2: two parts saved and loaded again, one deleted and saved.
+        Dim t As New Timer With {.Interval = 100}, loaded = ""
         AddHandler t.Tick, Sub()
                                t.Stop()
                                Dim e = Application.OpenForms.OfType(Of Form2)().Single()
                                e.ComboBox1.SelectedItem = "顧客A"
-                               e.DataGridView1.Rows.Add("抵抗", "R0603")
+                               e.DataGridView1.Rows.Add("抵抗", "R2012", "KOA", "220", "220R", "2012", "", "DigiKey", "1.2", "3.0")
+                               e.DataGridView1.Rows.Add("コンデンサ", "C1608")
+                               CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes)
+                               e.ComboBox1.SelectedItem = "マスター"
+                               e.ComboBox1.SelectedItem = "顧客A"
+                               loaded = String.Join("|", e.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell).Select(Function(x) x.Value))))
+                               e.DataGridView1.CurrentCell = e.DataGridView1(0, 0)
+                               CloseMessages(Sub() e.Button2.PerformClick(), DialogResult.Yes)
                                CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes)
                                e.Close()
                            End Sub
         t.Start()
         f.Button5.PerformClick()
-        Assert.StartsWith("抵抗,R0603,", IO.File.ReadAllText(f.TextBox1.Text & "/顧客A.TXT"))
+        Assert.Equal("抵抗,R2012,KOA,220,220R,2012,,DigiKey,1.2,3.0|コンデンサ,C1608,,,,,,,,|,,,,,,,,,", loaded)
+        Assert.Equal("コンデンサ,C1608,,,,,,,,,," & vbCrLf & vbCrLf, IO.File.ReadAllText(f.TextBox1.Text & "/顧客A.TXT"))
         f.Close()
     End Sub
 
@@ -104,8 +117,11 @@ Public Class ScreenTests
                           f.TextBox3.Text = d & "new.net"
                           f.TextBox4.Text = d & "old.net"
                       End Sub)
-        f.ComboBox4.Text = "PROTEL"
+        f.ComboBox4.Text = "CCF"
         f.ComboBox5.Text = "PROTEL"
+        Assert.Equal({"ネットフォーマットが一致しません。", "比較１のネットフォーマットが一致していません。もう一度フォーマットを確認してください。"}, CloseMessages(Sub() f.Button14.PerformClick()))
+        Assert.Empty(Application.OpenForms.OfType(Of Form6)())
+        f.ComboBox4.Text = "PROTEL"
         Assert.Empty(CloseMessages(Sub() f.Button14.PerformClick()))
         Dim r = My.MyProject.Forms.Form6
         Dim rows = Function(g As DataGridView) g.Rows.Cast(Of DataGridViewRow).Select(Function(x) String.Join(",", x.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value)))

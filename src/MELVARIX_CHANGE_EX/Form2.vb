@@ -55,10 +55,10 @@ Public Class Form2
         Do While (Not EOF(1))
             buf = LineInput(1)
             If buf <> "" Then
-                ' A line needs at least 11 comma fields, because Element(10) is read.
+                ' A line needs at least 10 comma fields, one for each of the 10 columns.
                 Element = buf.Split(",")
                 DataGridView1.Rows.Add(Element(0), Element(1), Element(2), Element(3), Element(4), _
-                                                                 Element(5), Element(6), Element(7), Element(8), Element(9), Element(10))
+                                                                 Element(5), Element(6), Element(7), Element(8), Element(9))
 
             End If
         Loop
@@ -96,8 +96,7 @@ Public Class Form2
                 ' AllowUserToAddRows adds.
                 If Element(0) <> "" Then
                     ' i is 10 here, so 11 fields are written; Element(10) is never filled, so each
-                    ' line ends "v9,,". Split on reload then yields 12 pieces, so the loader's
-                    ' Element(10) exists.
+                    ' line ends "v9,,". The loader reads the first 10.
                     For k = 0 To i
                         output = output + Element(k) + ","
                     Next

@@ -1,6 +1,6 @@
 Namespace SYVOLIN
 ''' <summary>
-''' Edits the customer list KOKYAKU.TXT in Form1.TextBox1's folder, one "name," line per customer.
+''' Edits the customer list KOKYAKU.TXT in Form1.TextBox1's folder, one "name,second field" line per customer.
 ''' </summary>
 Public Class Form3
 
@@ -21,7 +21,7 @@ Public Class Form3
                 buf = LineInput(1)
                 If buf <> "" Then
                     Element = buf.Split(",")
-                    DataGridView1.Rows.Add(Element(0))
+                    DataGridView1.Rows.Add(Element(0), Element(1))
                 End If
             Loop
             FileClose(1)
@@ -45,7 +45,7 @@ Public Class Form3
             For Each DataRow In DataGridView1.Rows
                 kokyaku = DataRow.Cells(0).Value
                 If kokyaku <> "" Then
-                    output = output + kokyaku + "," + vbCrLf
+                    output = output & kokyaku & "," & DataRow.Cells(1).Value & vbCrLf
                     Path = Form1.TextBox1.Text + "\" + kokyaku + ".TXT"
                     If Not System.IO.File.Exists(Path) Then
                         FileOpen(1, Path, OpenMode.Output)
