@@ -53,6 +53,23 @@ Public Class ExcelTests
         Assert.Contains("エラー総数      3件", t)
     End Sub
 
+    ' A key column past Z or a start row that is no number is refused before the compare starts.
+    <Fact>
+    Public Sub ExcelCompareRefusesKeyColumnOrStartRowOutOfRange()
+        Dim f = My.MyProject.Forms.FExcelCmp
+        f.Show()
+        f.Text1.Text = Book("k1.xls", "a")
+        f.Text2.Text = Book("k2.xls", "b")
+        f.CheckBox1.Checked = False
+        f.TextStartRow.Text = "1"
+        f.TextOrgC.Text = "27"
+        Assert.Equal({"比較基準列は１から２６で指定してください。"}, CloseMessages(Sub() f.Button4.PerformClick()))
+        f.TextOrgC.Text = "1"
+        f.TextStartRow.Text = "x"
+        Assert.Equal({"比較開始行を数値で指定してください。"}, CloseMessages(Sub() f.Button4.PerformClick()))
+        f.Close()
+    End Sub
+
     ' A Protel net of the parts given as "ref footprint value", written by the test.
     Private Shared Function Protel(ByVal name As String, ParamArray parts() As String) As String
         Dim t = ""

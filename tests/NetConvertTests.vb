@@ -112,10 +112,13 @@ Public Class NetConvertTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub RuleEditorsLoadEditAndSaveTheirSectionKeepingTheOthers()
-        ' The file as fmenu first writes it: no PNCHANGE section and no NET SET END:.
-        IO.File.WriteAllText(Cfg, "COUNT:|20|NCHANGE START:|NCHANGE END:|RCHANGE START:|RCHANGE END:|PCHANGE START:|PCHANGE END:|".Replace("|", vbCrLf))
+    ' The file as fmenu first writes it (no PNCHANGE section and no NET SET END:), and one with no
+    ' section at all, where each editor adds its own before NET SET END:.
+    <Theory>
+    <InlineData("COUNT:|20|NCHANGE START:|NCHANGE END:|RCHANGE START:|RCHANGE END:|PCHANGE START:|PCHANGE END:|", "COUNT:|20|NCHANGE START:|n|a|b|c|NCHANGE END:|RCHANGE START:|r|a|b|c|RCHANGE END:|PCHANGE START:|p|a|b|c|PCHANGE END:|PNCHANGE START:|m|a|b|c|PNCHANGE END:|NET SET END:")>
+    <InlineData("COUNT:|20|", "COUNT:|20|NCHANGE START:|n|a|b|c|NCHANGE END:|RCHANGE START:|r|a|b|c|RCHANGE END:|PNCHANGE START:|m|a|b|c|PNCHANGE END:|PCHANGE START:|p|a|b|c|PCHANGE END:|NET SET END:")>
+    Public Sub RuleEditorsLoadEditAndSaveTheirSectionKeepingTheOthers(ByVal first As String, ByVal expect As String)
+        IO.File.WriteAllText(Cfg, first.Replace("|", vbCrLf))
         Dim f = OpenFmain("", "", "")
         Dim forms = My.MyProject.Forms
         Dim eds = {(f.Button5, Function() CType(forms.Fbcn, Form), "n"), (f.Button6, Function() CType(forms.Fbcr, Form), "r"),
@@ -127,12 +130,11 @@ Public Class NetConvertTests
             g.Rows.Add("", "dropped", "", "")
             Save(ed.Item2)
         Next
-        Dim expect = "COUNT:|20|NCHANGE START:|n|a|b|c|NCHANGE END:|RCHANGE START:|r|a|b|c|RCHANGE END:|PCHANGE START:|p|a|b|c|PCHANGE END:|PNCHANGE START:|m|a|b|c|PNCHANGE END:|NET SET END:"
         Assert.Equal(expect, String.Join("|", IO.File.ReadAllLines(Cfg).Where(Function(l) l <> "")))
         ' Each editor loads its own rules back; one edited again leaves the other sections as they are.
         For Each ed In eds
             ed.Item1.PerformClick()
-            Assert.Equal({ed.Item3, "a", "b", "c"}, Enumerable.Range(0, 4).Select(Function(i) CStr(Grid(ed.Item2).Item(i, 0).Value)))
+            Assert.Equal({ed.Item3, "a", "b", "c", ""}, Enumerable.Range(0, 5).Select(Function(i) Grid(ed.Item2).Item(i Mod 4, i \ 4).Value & ""))
             Grid(ed.Item2).Item(1, 0).Value = "z"
             Save(ed.Item2)
             expect = expect.Replace(ed.Item3 & "|a|", ed.Item3 & "|z|")
@@ -163,11 +165,13 @@ Public Class NetConvertTests
         f.Button9.PerformClick()
         p = My.MyProject.Forms.Form7
         Assert.Equal("出力ファイル", p.TextBox1.Text)
-        p.DataGridView1.Rows.Add("R1", "2", "9")
+        ' Two rows swap R1's pins.
+        p.DataGridView1.Rows.Add("R1", "1", "2")
+        p.DataGridView1.Rows.Add("R1", "2", "1")
         CloseMessages(Sub() p.Button1.PerformClick())
         Dim o = Output()
-        Assert.Contains("N-1:IC1(5),R1(1);", o)
-        Assert.Contains("VCC:IC1(14),IC2(14),R1(9);", o)
+        Assert.Contains("N-1:IC1(5),R1(2);", o)
+        Assert.Contains("VCC:IC1(14),IC2(14),R1(1);", o)
         f.Close()
     End Sub
 

@@ -81,26 +81,35 @@ Public Class ScreenTests
         c = Application.OpenForms.OfType(Of Form3)().Single()
         Assert.Equal("佐藤", c.DataGridView1(1, 1).Value)
         c.Close()
-        ' Form2: two parts saved and loaded again, one deleted and saved.
-        Dim t As New Timer With {.Interval = 100}, loaded = ""
+        ' Form2: a customer with no parts file yet; two parts saved (a comma refused) and loaded
+        ' again, one deleted and saved.
+        IO.File.Delete(f.TextBox1.Text & "/顧客A.TXT")
+        Dim t As New Timer With {.Interval = 100}, loaded = "", msgs As New List(Of String)
         AddHandler t.Tick, Sub()
                                t.Stop()
                                Dim e = Application.OpenForms.OfType(Of Form2)().Single()
-                               e.ComboBox1.SelectedItem = "顧客A"
-                               e.DataGridView1.Rows.Add("抵抗", "R2012", "KOA", "220", "220R", "2012", "", "DigiKey", "1.2", "3.0")
-                               e.DataGridView1.Rows.Add("コンデンサ", "C1608")
-                               CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes)
-                               e.ComboBox1.SelectedItem = "マスター"
-                               e.ComboBox1.SelectedItem = "顧客A"
-                               loaded = String.Join("|", e.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell).Select(Function(x) x.Value))))
-                               e.DataGridView1.CurrentCell = e.DataGridView1(0, 0)
-                               CloseMessages(Sub() e.Button2.PerformClick(), DialogResult.Yes)
-                               CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes)
+                               Try
+                                   e.ComboBox1.SelectedItem = "顧客A"
+                                   e.DataGridView1.Rows.Add("抵抗", "R2012", "KOA", "220", "220R", "2012", "", "DigiKey", "1.2", "3.0")
+                                   e.DataGridView1.Rows.Add("コンデンサ", "C1608,0603")
+                                   msgs.AddRange(CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes))
+                                   e.DataGridView1(1, 1).Value = "C1608"
+                                   CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes)
+                                   e.ComboBox1.SelectedItem = "マスター"
+                                   e.ComboBox1.SelectedItem = "顧客A"
+                                   loaded = String.Join("|", e.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell).Select(Function(x) x.Value))))
+                                   e.DataGridView1.CurrentCell = e.DataGridView1(0, 0)
+                                   CloseMessages(Sub() e.Button2.PerformClick(), DialogResult.Yes)
+                                   CloseMessages(Sub() e.Button1.PerformClick(), DialogResult.Yes)
+                               Catch x As Exception
+                                   loaded = x.Message
+                               End Try
                                e.Close()
                            End Sub
         t.Start()
         f.Button5.PerformClick()
         Assert.Equal("抵抗,R2012,KOA,220,220R,2012,,DigiKey,1.2,3.0|コンデンサ,C1608,,,,,,,,|,,,,,,,,,", loaded)
+        Assert.Equal({"保存してよろしいですか？", "部品情報に（，）は使用できません。（，）を無くして保存して下さい。"}, msgs)
         Assert.Equal("コンデンサ,C1608,,,,,,,,,," & vbCrLf & vbCrLf, IO.File.ReadAllText(f.TextBox1.Text & "/顧客A.TXT"))
         f.Close()
     End Sub

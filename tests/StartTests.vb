@@ -2,9 +2,11 @@ Public Class StartTests
     <Fact>
     Public Sub StartLeavesFeaturesOffWithoutPasswordOrTrial()
         ResetRegistry()
+        ' A first run: the TS_SOFT folders are made with the net check file.
+        IO.Directory.Delete("/TS_SOFT", True)
         Dim menu = My.MyProject.Forms.fmenu
         menu.Show()
-        Assert.True(IO.File.Exists("/LANVIREX/SYS/NETCHG.CFG") And IO.Directory.Exists("/LANVIREX/DATA"))
+        Assert.True(IO.File.Exists("/LANVIREX/SYS/NETCHG.CFG") And IO.Directory.Exists("/LANVIREX/DATA") And IO.Directory.Exists("/TS_SOFT/DATA"))
         Assert.StartsWith("COUNT:", IO.File.ReadAllText("/TS_SOFT/SYS/NETSET.CFG"))
         Assert.Matches("^\d{12}$", Registry.CurrentUser.OpenSubKey("software\LANVIREX\NETCHANGEEX").GetValue("SERIAL"))
         Assert.False(menu.Button1.Enabled Or menu.Button2.Enabled Or menu.Button7.Enabled Or menu.Button8.Enabled)

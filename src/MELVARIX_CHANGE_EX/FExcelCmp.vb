@@ -182,6 +182,12 @@ Public Class FExcelCmp
         ElseIf Text1.Text = Text2.Text Then
             MsgBox("比較１と比較２のファイル名が同一になっております。")
             Return
+        ElseIf Not IsNumeric(TextStartRow.Text) Then
+            MsgBox("比較開始行を数値で指定してください。")
+            Return
+        ElseIf CheckBox1.CheckState <> CheckState.Checked And Not (IsNumeric(TextOrgC.Text) AndAlso Val(TextOrgC.Text) >= 1 And Val(TextOrgC.Text) <= 26) Then
+            MsgBox("比較基準列は１から２６で指定してください。")
+            Return
         End If
         Text4.TextAlign = HorizontalAlignment.Left ' 左寄せ
         Text4.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF)  '/* 文字色 */
@@ -222,7 +228,6 @@ Public Class FExcelCmp
         Dim siem_ex2(10000, 26) As String
         sp_ex1 = Text1.Text
         sp_ex2 = Text2.Text
-        ' Non-numeric start row text makes CInt throw after the progress dialog is already shown.
         strow = CInt(TextStartRow.Text)
 
         Form4.ProgressBar1.Value = 25
@@ -489,10 +494,11 @@ Public Class FExcelCmp
 
         sfile = "notepad.exe " & sl_ex1
         Shell(sfile, AppWinStyle.NormalFocus)
+        Exit Sub
 
-' Any error from writing the file or starting Notepad jumps here, and the click ends without a
-' message.
+' An error from writing the file or starting Notepad jumps here and is shown.
 Err1:
+        MsgBox("比較結果を表示できません。" & Err.Description)
 
 
     End Sub

@@ -90,6 +90,7 @@ Public Class Fbcn
 
         DataGridView1.Rows.Clear()
         DataGridView1.MultiSelect = False
+        DataGridView1.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
         DataGridView1.AllowUserToAddRows = True
         DataGridView1.Columns(0).ReadOnly = False
         DataGridView1.Columns(1).ReadOnly = False
@@ -205,8 +206,7 @@ Public Class Fbcn
                 Next
 
                 ' While s is 1, the old rule lines up to NCHANGE END: are dropped, because the
-                ' grid rules were already written after the start marker. If the file has no
-                ' NCHANGE START: line, the grid rules are never written.
+                ' grid rules were already written after the start marker.
                 s = 1
 
             ElseIf buf = "NCHANGE END:" Then
@@ -235,6 +235,14 @@ Public Class Fbcn
         ' If no NET SET END: was read, one is appended.
         If s <> 10 Then
             str2 = str2 & "NET SET END:" & cr
+        End If
+        ' A file with no NCHANGE START: line gets the section, with the grid rules, before NET SET END:.
+        If InStr(cr & str2, cr & "NCHANGE START:" & cr) = 0 Then
+            buf = "NCHANGE START:" & cr
+            For cur = 0 To idx
+                buf = buf & fcha(cur).cha & cr & fcha(cur).first & cr & fcha(cur).center & cr & fcha(cur).last & cr
+            Next
+            str2 = Replace(str2, "NET SET END:" & cr, buf & "NCHANGE END:" & cr & "NET SET END:" & cr)
         End If
 
 

@@ -62,7 +62,7 @@ Public Class Fbcpn
             inLine = LineInput(1)
             ' Each rule is four consecutive lines (character, start, middle, end), so "PNCHANGE
             ' START:", "A", "x", "y", "z" fills one row and leaves i = 1. Fewer than four lines
-            ' are not counted.
+            ' are not counted. After "PNCHANGE END:" potest is 5, so later lines are not read as rules.
             If inLine = "NET SET END:" Then
                 cell_read_end2 = 1
                 Exit Do
@@ -70,6 +70,7 @@ Public Class Fbcpn
                 potest = 1
             ElseIf inLine = "PNCHANGE END:" Then
                 cell_read_start = 1
+                potest = 5
             Else
                 If potest = 1 Then
                     dsave1(i).cha = inLine
@@ -119,6 +120,7 @@ Public Class Fbcpn
         DataGridView1.Rows.Clear()
 
         DataGridView1.MultiSelect = False
+        DataGridView1.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
         DataGridView1.AllowUserToAddRows = True
         DataGridView1.Columns(0).ReadOnly = False  '変換文字
         DataGridView1.Columns(1).ReadOnly = False  '先頭置換え文字

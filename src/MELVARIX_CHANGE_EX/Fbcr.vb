@@ -83,6 +83,7 @@ Public Class Fbcr
         maxi = i - 1
         DataGridView1.Rows.Clear()
         DataGridView1.MultiSelect = False
+        DataGridView1.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
         DataGridView1.AllowUserToAddRows = True
         DataGridView1.Columns(0).ReadOnly = False
 
@@ -202,6 +203,14 @@ Public Class Fbcr
             ' If the end marker was never found, it is added so the rewritten file always ends
             ' with it.
             totalstr = totalstr + "NET SET END:" + crlf
+        End If
+        ' A file with no "RCHANGE START:" line gets the section, with the grid rules, before "NET SET END:".
+        If InStr(crlf + totalstr, crlf + "RCHANGE START:" + crlf) = 0 Then
+            sbuf = "RCHANGE START:" + crlf
+            For i = 0 To maxi
+                sbuf = sbuf + cset(i).cha + crlf + cset(i).first + crlf + cset(i).center + crlf + cset(i).last + crlf
+            Next i
+            totalstr = Replace(totalstr, "NET SET END:" + crlf, sbuf + "RCHANGE END:" + crlf + "NET SET END:" + crlf)
         End If
         FileOpen(1, fname, OpenMode.Output)
         ' PrintLine adds one more line break after the final crlf.

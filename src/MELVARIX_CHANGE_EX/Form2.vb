@@ -14,6 +14,7 @@ Public Class Form2
         Me.Text = "顧客別部品情報"
         DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         DataGridView1.MultiSelect = False
+        DataGridView1.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
         DataGridView1.AllowUserToAddRows = True
 
 
@@ -50,6 +51,8 @@ Public Class Form2
         DataGridView1.Rows.Clear()
         kokyaku = ComboBox1.Text
         Path = Form1.TextBox1.Text + "\" + kokyaku + ".TXT"
+        ' A customer with no parts file yet starts with an empty grid; saving makes the file.
+        If Not System.IO.File.Exists(Path) Then Exit Sub
 
         FileOpen(1, Path, OpenMode.Input)
         Do While (Not EOF(1))
@@ -90,6 +93,11 @@ Public Class Form2
                 i = 0
                 For Each DataCol In DataGridView1.Columns
                     Element(i) = DataGridView1(i, j).Value
+                    ' A comma would split the value into two fields when the file is read again.
+                    If InStr(Element(i), ",") > 0 Then
+                        MsgBox("部品情報に（，）は使用できません。（，）を無くして保存して下さい。")
+                        Exit Sub
+                    End If
                     i = i + 1
                 Next
                 ' Rows with an empty first cell are dropped, including the blank new-row line that
@@ -121,11 +129,13 @@ Public Class Form2
         Dim code_num As String
         i = 0
         Console.WriteLine("選択されている行")
-        ' MultiSelect is off, so at most one row is collected.
+        ' MultiSelect is off, so at most one row is collected. The blank new-row line is skipped.
         For Each Row In DataGridView1.SelectedRows
             Console.WriteLine(Row.Index)
-            row_num(i) = Row.Index
-            i = i + 1
+            If Not Row.IsNewRow Then
+                row_num(i) = Row.Index
+                i = i + 1
+            End If
         Next
 
         For j = 0 To i - 1

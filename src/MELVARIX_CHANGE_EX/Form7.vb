@@ -87,10 +87,11 @@ Public Class Form7
 
                 'ピン名読み込み
                 For itl = 0 To k - 1
-                    ' Every pair is tried in grid order on the same value. A.1 to A.2 followed by
-                    ' A.2 to A.3 turns A.1 into A.3, so row order matters.
+                    ' The first pair in grid order whose old pin matches renames the pin, and no
+                    ' other pair is tried on it, so two rows can swap the pins of one part.
                     If tempn(j) = ref(itl) Then
                         tempn(j) = nref(itl)
+                        Exit For
                     End If
                 Next itl
                 ' バッファに保存
@@ -129,6 +130,7 @@ Public Class Form7
 
     Private Sub Form7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        DataGridView1.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
     End Sub
 End Class
 End Namespace

@@ -79,7 +79,10 @@ Public Class fmenu
         End If
 
         ' The default conversion file is written only when it is missing, with COUNT 20 and empty
-        ' start and end markers for the three sections.
+        ' start and end markers for the three sections. Its folder and the results folder are made
+        ' on a first run.
+        Directory.CreateDirectory(sPath & "TS_SOFT\SYS")
+        Directory.CreateDirectory(sPath & "TS_SOFT\DATA")
         If Directory.Exists(netcfg) = True Then
         Else
             If File.Exists(netcfg) = True Then

@@ -189,6 +189,7 @@ label1:
         Fmain.DataGridView3.Rows.Clear()
 
         Fmain.DataGridView3.MultiSelect = False '複数行選択禁止
+        Fmain.DataGridView3.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
         Fmain.DataGridView3.AllowUserToAddRows = False '行追加禁止
         Fmain.DataGridView3.Columns(0).ReadOnly = False
         Fmain.DataGridView3.Columns(1).ReadOnly = True

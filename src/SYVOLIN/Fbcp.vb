@@ -67,6 +67,7 @@ Public Class Fbcp
 
         DataGridView1.Rows.Clear()
         DataGridView1.MultiSelect = False
+        DataGridView1.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
         DataGridView1.AllowUserToAddRows = True
 
         DataGridView1.Columns(0).ReadOnly = False
@@ -169,9 +170,16 @@ Public Class Fbcp
             End If
         Loop
         FileClose(1)
-        ' If the file had no START line, no rules are written.
         If GY <> 10 Then
             SETTEXT = SETTEXT & "NET SET END:" & MC
+        End If
+        ' A file with no PCHANGE START: line gets the section, with the grid rules, before NET SET END:.
+        If InStr(MC & SETTEXT, MC & "PCHANGE START:" & MC) = 0 Then
+            k = "PCHANGE START:" & MC
+            For [SET] = 0 To NC
+                k = k & CSETD([SET]).cha & MC & CSETD([SET]).first & MC & CSETD([SET]).center & MC & CSETD([SET]).last & MC
+            Next
+            SETTEXT = Replace(SETTEXT, "NET SET END:" & MC, k & "PCHANGE END:" & MC & "NET SET END:" & MC)
         End If
 
         FileOpen(1, wfname, OpenMode.Output)

@@ -11,6 +11,7 @@ Public Class Form3
     Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim buf As String
         Dim Element() As String
+        DataGridView1.DefaultCellStyle.DataSourceNullValue = ""  ' 消したセルは DBNull でなく ""
 
         buf = Form1.TextBox1.Text + "\KOKYAKU.TXT"
         If Not System.IO.File.Exists(buf) Then
@@ -45,6 +46,10 @@ Public Class Form3
             For Each DataRow In DataGridView1.Rows
                 kokyaku = DataRow.Cells(0).Value
                 If kokyaku <> "" Then
+                    If InStr(kokyaku & DataRow.Cells(1).Value, ",") > 0 Then
+                        MsgBox("顧客情報に（，）は使用できません。（，）を無くして保存して下さい。")
+                        Exit Sub
+                    End If
                     output = output & kokyaku & "," & DataRow.Cells(1).Value & vbCrLf
                     Path = Form1.TextBox1.Text + "\" + kokyaku + ".TXT"
                     If Not System.IO.File.Exists(Path) Then
