@@ -70,9 +70,11 @@ Public Class ScreenTests
         Assert.Same(f, c.Owner)
         Assert.Equal("マスター", c.DataGridView1(0, 0).Value)
         c.DataGridView1.Rows.Add("顧客B")
-        c.DataGridView1.Rows.Add("顧客A", "佐藤")
+        c.DataGridView1.Rows.Add("顧客A", "佐藤,太郎")
         c.DataGridView1.CurrentCell = c.DataGridView1(0, 1)
         Assert.Equal({"顧客Bを削除しますか？"}, CloseMessages(Sub() c.Button2.PerformClick(), DialogResult.Yes))
+        Assert.Equal({"保存してよろしいですか？", "顧客情報に（，）は使用できません。（，）を無くして保存して下さい。"}, CloseMessages(Sub() c.Button1.PerformClick(), DialogResult.Yes))
+        c.DataGridView1(1, 1).Value = "佐藤"
         Assert.Equal({"保存してよろしいですか？"}, CloseMessages(Sub() c.Button1.PerformClick(), DialogResult.Yes))
         c.Close()
         Assert.Equal("マスター," & vbCrLf & "顧客A,佐藤" & vbCrLf & vbCrLf, IO.File.ReadAllText(f.TextBox1.Text & "/KOKYAKU.TXT"))
