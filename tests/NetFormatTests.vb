@@ -56,17 +56,24 @@ Public Class NetFormatTests
     <InlineData("OHM-3", "sfx.net", "R1=R0603/10K U1=SO14/74HC00")>
     <InlineData("SFX", "sfx.net", "R1=R0603/10K U1=SO14/74HC00")>
     <InlineData("CADLUS-ONE(Reverse Net)", "cadlusone.net", "")>
+    <InlineData("CADLUS-ONE(Reverse Net)", "cadlusone2.net", "")>
     <InlineData("CADLUS-PC(Reverse Net)", "cadluspc.net", "")>
     <InlineData("CADVANCE", "cadvance.net", "R1=R0603/10K U1=SO14/74HC00", True)>
     <InlineData("CR2000", "cr2000.net", "")>
+    <InlineData("CR2000", "cr2000b.net", "")>
     <InlineData("CCF", "ccf.net", "R1=R0603/R0603 U1=SO14/SO14")>
+    <InlineData("CCF", "ccf2.net", "R1=R0603/R0603 R2=R0603/R0603 U1=SO14/SO14")>
     <InlineData("CR3000", "ccf.net", "R1=R0603/R0603 U1=SO14/SO14")>
     <InlineData("CR(NDF)", "crndf.net", Parts)>
+    <InlineData("CR(NDF)", "crndf2.net", Parts)>
     <InlineData("CSi", "csi.net", Parts)>
+    <InlineData("CSi", "csiparts.net", Parts, False, "")>
     <InlineData("CSi_Ver5", "csi5.net", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("CSi_Ver5 PARTS", "csi5parts.net", "R1=R0603/10K/// U1=SO14/74HC00///", False, "")>
+    <InlineData("CSi_Ver5 PARTS", "csi5parts2.net", "R1=R0603/10K U1=SO14/74HC00///", False, "")>
     <InlineData("DesignSpark PCB", "dsp.net", "", True)>
     <InlineData("DesignSpark1", "dsp1.net", "")>
+    <InlineData("DesignSpark1", "dsp1end.net", "")>
     <InlineData("DREAM CAD", "dream.net", Parts, True)>
     <InlineData("EAGLE", "eagle.net", "", True)>
     <InlineData("Expedition PCB", "exp.net", "R1=R0603/ U1=SO14/")>
@@ -74,15 +81,19 @@ Public Class NetFormatTests
     <InlineData("FUTURE(NETC)", "futnetc.net", Parts)>
     <InlineData("ICAD", "icad.net", Parts, True)>
     <InlineData("INTERGRA", "intergra.net", "R1=10K/10K U1=74HC00/74HC00", True)>
+    <InlineData("INTERGRA", "intergra2.net", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("Kicad(Pcbnew)", "kicad.net", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("MM-COLMO_NEO & MM2", "mmc.net", Parts, True)>
     <InlineData("MENTOR", "mentor.net", "R1=R0603/10K U1=SO14/74HC00")>
+    <InlineData("MENTOR", "mentor2.net", "NT1=SHORT/NETTIE R1=R0603/10K U1=SO14/74HC00", False, "GND:R1.2,U1.7 N1:U1.1,U1.2,U1.3 N2: VCC:R1.1,U1.14")>
     <InlineData("MYPCB", "mypcb.net", "R1=R0603/R0603 U1=SO14/SO14", True)>
     <InlineData("PADS2000", "pads2000.net", "R1=R0603/R0603 U1=SO14/SO14")>
     <InlineData("PADSPCB & LAYOUT & LOGIC", "padspcb.net", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("PADS-POWERPCBV9", "pads9.net", "R1=R0603/R0603 U1=SO14/SO14", True)>
+    <InlineData("PADS-POWERPCBV9", "pads9parts.net", "R1=R0603/R0603 TP1=/ U1=SO14/SO14", False, "")>
     <InlineData("PADSPERFORM", "padsperform.net", "")>
     <InlineData("Pcad(nlt)", "pcadnlt.net", "R1=R0603/ U1=SO14/", True)>
+    <InlineData("Pcad(nlt)", "pcadnlt2.net", "NS1=NETSHORT/ R1=R0603/ U1=SO14/")>
     <InlineData("Pcad(wrl)", "pcadwrl.net", "", True)>
     <InlineData("PCB EXPERT", "pcbexpert.net", "", True)>
     <InlineData("POWER-VIEW", "powerview.net", "", True)>

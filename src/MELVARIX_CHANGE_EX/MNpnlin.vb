@@ -50,7 +50,7 @@ Module mnpnlin
                     S0 = ""
                     S01 = ""
 
-                ElseIf flag = 1 And S0 = "NETS" Then
+                ElseIf flag = 1 And S0 = "NETS" And S01 = "" Then
                     checknet = "good"
                     GoTo lblend
 

@@ -19,8 +19,8 @@ Module mnpap9in
         ' File 1 stays open after the part loop, so the net loop picks up at the line after *NET*
         ' or *CONNECTION*.
         FileOpen(1, fname, OpenMode.Input)
-        Do Until EOF(1)
-20:         data = LineInput(1)
+20:     Do Until EOF(1)
+            data = LineInput(1)
             work = ""
             If data = "" Then
                 GoTo 20
@@ -30,8 +30,9 @@ Module mnpap9in
             ' Lines starting with "!" are skipped.
             If pnstr1 = "!" Then GoTo 20
             ' The line is split on single spaces. The part name and package must be separated by
-            ' exactly one space, or sp1(1) is empty.
-            sp1 = data.Split(" ")
+            ' exactly one space, or sp1(1) is empty; the added space gives a part with no package
+            ' an empty sp1(1).
+            sp1 = (data & " ").Split(" ")
             If pnstr1 = "!" Then GoTo 20
             If sp1(0) = "*PART*" Then
                 sp1(0) = "" : ptbuff(1) = "" : ptbuff(2) = "" : ptbuff(3) = ""

@@ -67,11 +67,10 @@ Module mncloin
                 Exit For
             Else
                 chlen = Len(netline(rline))
-                ' One step past the end, where Mid returns "", which is neither a separator nor
-                ' added to a token.
+                ' One step past the end, where the added space closes the line's last token.
                 chlen = chlen + 1
                 For i = 1 To chlen
-                    idntcl = Mid(netline(rline), i, 1)
+                    idntcl = Mid(netline(rline) & " ", i, 1)
                     ' A token completes only when a space follows it; tabs are dropped, not
                     ' treated as separators.
                     If ist = 1 And crfle <> "" And idntcl = " " Then

@@ -88,7 +88,7 @@ Module mncr2in
                     netname(0) = temp
                     temp = ""
                     logdrv = 2
-                ElseIf pinc = "," And temp <> "" Or pin = ln Then
+                ElseIf (pinc = "," Or pin = ln) And temp <> "" Then
                     logrcv = Len(temp)
                     logrcv = logrcv + 1
                     netname(logdrv) = ""

@@ -252,6 +252,14 @@ Module mncr5in
 
                                     kk = 3
 
+                                    ' A ';' straight after the range closes the part.
+                                ElseIf kk = 32 And chr = ";" Then
+
+                                    myname(1) = ""
+                                    myname(3) = ""
+
+                                    kk = 2
+
                                     '***1行の部品情報の処理　ネット情報終了
                                 ElseIf kk = 3 And chr = ";" And lnbf = "" And myname(1) <> "" Then
 

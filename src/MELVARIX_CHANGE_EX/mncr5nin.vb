@@ -101,7 +101,7 @@ Module mncr5nin
         checknet = "bad"
 
         w = 1
-        ' i is reused as a colon counter for the format check; 0 means the format is not yet
+        ' i is reused as a colon counter for the format check, which runs until the format is
         ' confirmed.
         i = 0
         k = 1
@@ -117,7 +117,7 @@ Module mncr5nin
             l = l + 1
 
             'まだ正規型と判定されていなければ
-            If i = 0 Then
+            If checknet = "bad" Then
 
                 ' Colons are counted across lines until the total passes 7. For example, lines
                 ' with 5 and 3 colons give 8 and mark the file "good".
@@ -137,7 +137,7 @@ Module mncr5nin
                 If i > 7 Then                                               '正規化されたデータ
 
                     checknet = "good"
-                    ' Setting i to 1 stops any further counting.
+                    ' The count is not needed again.
                     i = 1
                 End If
             End If

@@ -38,7 +38,8 @@ Module mncsi5pin
 
             For k = 1 To linenum
 
-                onechar = Mid(temp1, k, 1)
+                ' One step past the end, the added tab closes the row's last column.
+                onechar = Mid(temp1 & vbTab, k, 1)
 
                 ' The keyword tests run at the top of each character step, so a token is tested
                 ' just after its last character is added.
@@ -97,14 +98,15 @@ Module mncsi5pin
                 ElseIf newstate = 12 And onechar = vbTab Then
                     temp(6) = temp(6) + "/" + refnew
                     refnew = ""
-                    ' newstate carries over between lines, so a row must close its twelfth column
-                    ' with a tab to return to state 1. The rest of the row is skipped.
+                    ' The twelfth column ends the row, and the rest of it is skipped.
                     newstate = 1
                     GoTo LOOPheader1
                 ElseIf onechar <> " " And onechar <> "" And onechar <> vbTab Then
                     refnew = refnew + onechar
                 End If
             Next k
+            ' A row with fewer than twelve columns ends at its line end too.
+            If newstate > 1 Then newstate = 1
 ' temp(2) may list several names separated by commas. Each name gives its own record and shares
 ' the other columns, so "A,B" yields two records.
 LOOPheader1:

@@ -18,9 +18,9 @@ Module mncsiin
         checknet = "bad"
 
         q1 = 1
-        Do While Not EOF(1)
-
+        ' A jump to LOOPFW1 tests for the end of the file before the next line is read.
 LOOPFW1:
+        Do While Not EOF(1)
 
             temp1 = LineInput(1)
 

@@ -77,10 +77,11 @@ Module mndsp1in
 
                     Else
                         If temp80(0) <> "" Then
-                            ' After spaces are removed, a pin line needs at least two dots. The
-                            ' text before the first dot is dropped, so "A.U1.3" becomes "U1.3".
+                            ' After spaces are removed, a pin line needs at least two dots, and a
+                            ' line with fewer is skipped. The text before the first dot is
+                            ' dropped, so "A.U1.3" becomes "U1.3".
                             tempss = tempss.Replace(" ", "")
-                            If tempss <> "" Then
+                            If tempss.Split(".").Length > 2 Then
                                 ssas = tempss.Split(".")
                                 temp80(cnt) = ssas(1) + "." + ssas(2)
                                 cnt = cnt + 1

@@ -138,6 +138,13 @@ ec:
                 End If
             Next
         End While
+        ' A net still pending at the end of the file is packed as well.
+        If Not stemp2(0) = "" Then
+            stemp2(1) = n - 2
+            mntsout.ntsout(stemp2, t1)
+            tempn(colP) = t1
+            colP += 1
+        End If
         FileClose(1)
         tempn(0) = colP - 1
         Array.Clear(stemp2, 0, stemp2.Length)

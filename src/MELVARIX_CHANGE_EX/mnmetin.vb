@@ -30,9 +30,9 @@ Module mnmetin
                 k1 = Mid(t, r, 1)
                 ' "#" marks a comment only in column 1.
                 If k1 = "#" And r = 1 Then Exit For
-                ' t1 is tested before the current character is used, so this fires on any token
-                ' equal to NET.
-                If t1 = "NET" Then
+                ' t1 is tested before the current character is used, so this fires when a line's
+                ' first token is NET.
+                If t1 = "NET" And stempu(2) = "" And (k1 = " " Or k1 = vbTab) Then
                     t1 = ""
                     checknet = "good"
                     tempp(0) = colP - 1
@@ -111,7 +111,8 @@ netline:
                     r += 1
                     t1 = ""
                     k1 = ""
-                    While Not k1 = "'"
+                    ' A name with no closing quote runs to the end of the line.
+                    While Not k1 = "'" And r <= length
                         k1 = Mid(t, r, 1)
                         If Not k1 = "'" Then t1 &= k1
                         r += 1

@@ -170,8 +170,10 @@ Ns1:                temp2 = ""
                             etpr = etpr + 1
                             temp2 = ""
                             ' A trailing comma continues the net. Ns1 keeps tempall(0) and etpr,
-                            ' so the next line's pins join this net.
+                            ' so the next line's pins join this net; on the last line the net is
+                            ' stored as it is.
                             If dH = "," And CNUM = Tcount - 1 Then
+                                If EOF(1) Then Exit For
                                 GoTo Ns1
                             End If
 

@@ -84,8 +84,8 @@ Ns1:
             Else
                 etpr = 0
                 eprr = 0
-                Do Until EOF(1)
-Ns2:                temp2 = ""
+Ns2:            Do Until EOF(1)
+                    temp2 = ""
                     temp = LineInput(1)     ' 1ラインを読み込む
                     ' The dot state is kept per line.
                     eprr = 0
