@@ -137,8 +137,6 @@ Module mncr5nin
                 If i > 7 Then                                               '正規化されたデータ
 
                     checknet = "good"
-                    ' The count is not needed again.
-                    i = 1
                 End If
             End If
 
