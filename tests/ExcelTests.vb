@@ -119,6 +119,10 @@ Public Class ExcelTests
         Assert.Empty(CloseMessages(Sub() f.Button6.PerformClick()))
         Assert.Equal(vbLf & "1: A=1 B=マスター F=データパス G=" & f.TextBox1.Text & vbLf & "2: A=2 B=A社 C=山田 F=パーツ拡張子" & vbLf & "3: F=設定データパス G=/LANVIREX\SYS\NETCHG.CFG" & vbLf, Cells(f.Textout.Text, "設定"))
         Assert.Equal(vbLf & "4: B=1 C=9 D=R10,R1,R2,R4,R5,R6,R7 E=10K" & vbLf & "5: B= C= D=R8,R9" & vbLf & "6: B=2 C=1 D=R3 E=1K" & vbLf, Cells(f.Textout.Text, "入力画面"))
+        ' A net with no parts gives no row.
+        f = Parts(Protel("g0.net"), "PROTEL", "g0.xls")
+        CloseMessages(Sub() f.Button6.PerformClick())
+        Assert.DoesNotContain("4:", Cells(f.Textout.Text, "入力画面"))
     End Sub
 
     ' 個別出力: a row per part; 値(val) puts field 3 in E in place of field 1.

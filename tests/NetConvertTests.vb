@@ -175,6 +175,24 @@ Public Class NetConvertTests
         f.Close()
     End Sub
 
+    ' A one-pin net, a 24-character name and a pin of a part not in DEFINITION, written into a
+    ' folder with a dot in its name (MM-COLMO writes its parts file beside the net).
+    <Theory>
+    <InlineData("D2 CAD", "out.net", "N3 : IC2\(2\) ;\r")>
+    <InlineData("Pcad(wrl)", "out.net", "  LONG_NET_NAME_OF_24CHARS +IC1-2")>
+    <InlineData("CR(NDF)", "out.net", """LONG_NET_NAME_OF_24CHARS"": +: """" +: """" +: ""X9""")>
+    <InlineData("MM-COLMO_NEO & MM2", "out.PRT", "10K !10K ;R1")>
+    Public Sub WritesOnePinNetsLongNamesAndUnlistedParts(ByVal outFmt As String, ByVal file As String, ByVal expect As String)
+        WriteCfg("30", "", "", "", "")
+        Dim f = OpenFmain(Ccf.Replace("N2: IC1(3),IC2(ANODE);", "N2: IC1(3),IC2(ANODE);" & vbCrLf & "N3: IC2(2);" & vbCrLf & "LONG_NET_NAME_OF_24CHARS: IC1(2),X9(1);"), "CCF", outFmt)
+        IO.Directory.CreateDirectory(dir & "/v1.0")
+        IO.File.Delete(dir & "/v1.0/" & file)
+        f.TextBox2.Text = dir & "/v1.0/out.net"
+        Convert(f)
+        Assert.Matches(expect, IO.File.ReadAllText(dir & "/v1.0/" & file))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub EmptyFieldOrWrongFormatGivesTheMessageAndWritesNothing()
         WriteCfg("20", "", "", "", "")

@@ -36,7 +36,7 @@ Module mnpexout
                     bl = Mid(templine(j), k, 1)
                     ' The last "." splits part from pin, e.g. U1.7 gives part U1 and pin 7.
                     If bl = "." Then
-                        partnm = s1
+                        partnm = Mid(templine(j), 1, k - 1)
                         s1 = ""
                     Else
                         s1 = s1 + bl

@@ -339,15 +339,16 @@ aa6:
             ' + 1).
             For ib As Integer = 2 To nets1(1) + 1
                 otex = ""
+                r3net = ""
                 leng = Len(nets1(ib))
                 leng = leng + 1
                 ' The loop runs one position past the end; Mid returns "" there, so nothing is
                 ' added. For a single-dot entry such as "U1.5", r3net ends as "U1" and otex as
-                ' "5".
+                ' "5", and "DB0.U92.22" gives "DB0.U92" and "22".
                 For is1 As Integer = 1 To leng
                     r2net = Mid(nets1(ib), is1, 1)
                     If r2net = "." Then
-                        r3net = otex
+                        r3net = Mid(nets1(ib), 1, is1 - 1)
                         otex = ""
                     Else
                         otex = otex & r2net
@@ -524,12 +525,13 @@ aa6:
             ts1net(nets1, tempn(ibb))        'temp-->nets1
             For ib As Integer = 2 To nets1(1) + 1
                 otex = ""
+                r3net = ""
                 leng = Len(nets1(ib))
                 leng = leng + 1
                 For is1 As Integer = 1 To leng
                     r2net = Mid(nets1(ib), is1, 1)
                     If r2net = "." Then
-                        r3net = otex
+                        r3net = Mid(nets1(ib), 1, is1 - 1)
                         otex = ""
                     Else
                         otex = otex & r2net

@@ -60,14 +60,14 @@ Module mchgpin
                                 If mae = ref(Lf) Then
                                     '使用されているピン名をチェック
                                     For Lg = 0 To 30
-                                        If (nref(Lg) = mae + ushiro) Then
+                                        If (nref(Lg) = Mid$(max_l(j), 1, i - 1)) Then
                                             GoTo pinjump1
                                         End If
                                     Next Lg
                                     ' Later slots still run after a match, so a new pin can be
                                     ' changed again by another slot with the same prefix.
                                     If temp = ref(Lf + 10) Then
-                                        max_l(j) = mae + ushiro + "." + ref(Lf + 20)
+                                        max_l(j) = Mid$(max_l(j), 1, i - 1) + "." + ref(Lf + 20)
                                     End If
                                 End If
                             Next Lf

@@ -91,6 +91,8 @@ Module mncr5nout
                     End If
                     n = n + 1
                 Loop
+                ' A part missing from the list gets empty fields, not the last part's.
+                Array.Clear(nettemp, 0, nettemp.Length)
 Line7:
 
                 'string on search list

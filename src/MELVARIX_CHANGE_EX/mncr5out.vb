@@ -48,7 +48,7 @@ Module mncr5out
         comma = vbLf
         comment = vbCrLf
 
-        ' netout holds power net names and nettemp ground net names. Slots 0 to 49 are compared
+        ' netout holds power net names and nettemp ground net names. Slots 1 to 50 are compared
         ' below.
         Call PowerOut(netout, nettemp)
 
@@ -197,7 +197,7 @@ Module mncr5out
 
             ' A name in the power list goes to POWER and one in the ground list to GROUND, instead
             ' of the NET block. Power is checked first at each index.
-            For z = 0 To 49
+            For z = 1 To 50
                 If component(0) = netout(z) Then
                     'append to power nets
                     pwrnet = pwrnet + netstr + comment

@@ -88,7 +88,7 @@ Module mnd2cout
                 dm(n0) = comp
                 myname = ""
 
-                If n0 = 2 Then
+                If n0 = 2 And dm(1) <> 1 Then
                     revout = revout & dm(n0) & " , "
                 ElseIf n0 = dm(1) + 1 Then
                     revout = revout & dm(n0) & " ;"

@@ -201,11 +201,12 @@ label1:
     '*  電源ネット格納
     '*  power()とgnd()にDataGridviewの値を格納
     Public Sub PowerOut(ByRef power() As String, ByRef gnd() As String)
-        ' Reads rows 0 to 49 into indices 0 to 49, so the grid must hold at least 50 rows.
+        ' Reads rows 0 to 49 into indices 1 to 50, as PowerIn fills them, so the grid must hold
+        ' at least 50 rows.
         Dim j As Integer
-        For j = 0 To 49
-            power(j) = Fmain.DataGridView3.Item(0, j).Value
-            gnd(j) = Fmain.DataGridView3.Item(1, j).Value
+        For j = 1 To 50
+            power(j) = Fmain.DataGridView3.Item(0, j - 1).Value
+            gnd(j) = Fmain.DataGridView3.Item(1, j - 1).Value
         Next j
     End Sub
 End Module

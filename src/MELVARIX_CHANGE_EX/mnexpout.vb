@@ -96,7 +96,7 @@ Module mnexpout
                     stmp3 = stmp3 + " \" + netw(2) + "\"
                 Else
                     stmp3 = stmp3 + " " + bp + "* "
-                    partleng = Len(netw(1))
+                    partleng = Len(netw(2))
                     id = 2 + partleng + 3
                     stmp3 = stmp3 + " \" + netw(2) + "\"
                 End If

@@ -18,10 +18,10 @@ Namespace MELVARIX_CHANGE_EX
             Dim JS As Integer
             JS = Len(fname)
             JS = JS + 1
-            ' The name is cut at the first '.', even one in a folder name, so "BOARD.NET" gives
-            ' "BOARD.PRT". With no dot fname2 equals fname, and the netlist written later
-            ' overwrites the parts file.
-            For B = 1 To JS
+            ' The folder is kept and the file name is cut at its first '.', so "BOARD.NET" gives
+            ' "BOARD.PRT". A name with no dot gets ".PRT" added.
+            fname2 = Mid(fname, 1, Math.Max(InStrRev(fname, "/"), InStrRev(fname, "\")))
+            For B = Len(fname2) + 1 To JS
                 ddcc = Mid(fname, B, 1)
                 Select Case ddcc
                     Case "."
@@ -31,6 +31,7 @@ Namespace MELVARIX_CHANGE_EX
                         fname2 = fname2 + ddcc
                 End Select
             Next B
+            fname2 = fname2 + ".PRT"
 vb6WAKARANAI785:
             'パーツファイルの加工
             temp1 = temp1 + "$PTS" + EnterCode

@@ -35,7 +35,7 @@ Module mnpwrout
 
             Call mnettool.ts1net(netpart, tempn(k))
             pts = Len(netpart(0))
-            If pts > 25 Then
+            If pts > 23 Then
                 textall = textall & "  " & netpart(0) & " "
             Else
                 textall = textall & "  " & netpart(0)

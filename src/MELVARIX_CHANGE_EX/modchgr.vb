@@ -26,6 +26,8 @@ Module modchgr
             For j = 2 To parts(1) + 1
                 k = Len(parts(j))
                 k = k + 1
+                pt = ""
+                ptr = ""
                 For l = 1 To k
                     pin = Mid(parts(j), l, 1)
                     ' Letters A to Z build pt, and all other characters build ptr, until the ".".

@@ -120,6 +120,8 @@ Module popeout
             Call ptsout(spart3, ssout)
             temppp(inet1) = temppp(inet1) & ssout & crlf
         End If
+        ' An empty list has no last group, and no slot is used.
+        If inet2 = 0 Then inet1 = 0
         ' Slots 1 to inet1 are now in use.
         StrSort(temppp, 1, inet1, 0)
         iout = 1
