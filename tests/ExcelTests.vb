@@ -72,10 +72,7 @@ Public Class ExcelTests
 
     ' A Protel net of the parts given as "ref footprint value", written by the test.
     Private Shared Function Protel(ByVal name As String, ParamArray parts() As String) As String
-        Dim t = ""
-        For Each p In parts
-            t &= "[" & vbCrLf & p.Replace(" ", vbCrLf) & vbCrLf & vbCrLf & "]" & vbCrLf
-        Next
+        Dim t = String.Concat(parts.Select(Function(p) "[" & vbCrLf & p.Replace(" ", vbCrLf) & vbCrLf & vbCrLf & "]" & vbCrLf))
         IO.File.WriteAllText(IO.Path.GetTempPath() & name, t & "(" & vbCrLf & "GND" & vbCrLf & "R1-1" & vbCrLf & ")" & vbCrLf)
         Return IO.Path.GetTempPath() & name
     End Function
@@ -147,6 +144,11 @@ Public Class ExcelTests
         ' A net of another format: netr's message, then the check's own, and no workbook.
         f.ComboBox1.Text = "CCF"
         Assert.Equal({"ネットフォーマットが一致しません。", "ネットフォーマットが一致しません。"}, CloseMessages(Sub() f.Button6.PerformClick()))
+        ' A net of more parts than the list holds: the limit's message, the progress window gone.
+        CloseMessages(Sub() f.Textin.Text = Protel("big.net", Enumerable.Range(1, 100001).Select(Function(i) "R" & i & " AX 10K").ToArray()))
+        f.ComboBox1.Text = "PROTEL"
+        Assert.Equal({"ネット数の許容量が越えました。"}, CloseMessages(Sub() f.Button6.PerformClick()))
+        Assert.False(My.MyProject.Forms.Form4.Visible)
         f.ComboBox1.Text = ""
         Assert.Equal({"変換ファイルフォーマットを指定してください。"}, CloseMessages(Sub() f.Button6.PerformClick()))
         f.ComboBox1.Text = "Excel Data"
@@ -159,6 +161,8 @@ Public Class ExcelTests
         f.Textout.Text = ""
         Assert.Equal({"変換後ファイル名を指定してください。"}, CloseMessages(Sub() f.Button9.PerformClick()))
         Assert.False(IO.File.Exists(out))
+        ' Closing writes the settings file on the channel the net was read on.
+        f.Close()
     End Sub
 
     ' 空データ作成: the template with the settings and customers, and no parts.

@@ -45,6 +45,13 @@ Public Class ScreenTests
         For Each n In {d & "a.net", d & "b.net"}
             IO.File.WriteAllText(n, String.Join(vbCrLf, Enumerable.Repeat("R1-1-2", 11)))
         Next
+        ' A path being typed: one or two characters, no file yet, so nothing is guessed or said.
+        For Each box In {f.Textin, f.TextBox3, f.TextBox4}
+            Assert.Empty(CloseMessages(Sub()
+                                           box.Text = "/"
+                                           box.Text = "/t"
+                                       End Sub))
+        Next
         f.Textin.Text = d & "a.net"
         f.Textin.Text = d & "b.net"
         Dim c = My.MyProject.Forms.Form5

@@ -282,6 +282,8 @@ Public Class Form1
             ElseIf ComboBox1.Text = "Excel Data" And (texcel4.Text = "" Or texcel4.Text = "0") Then
                 MsgBox("読込用エクセルの部品番号の列番号を指定して下さい。")
             Else
+                ' An error from here on goes to Err1, where its number picks the message.
+                On Error GoTo Err1
                 Form4.Show()
                 Form4.ProgressBar1.Value = CSng("10")
                 Form4.Label1.Text = "ネット変換処理中"
@@ -422,6 +424,7 @@ Public Class Form1
                     Form4.ProgressBar1.Value = 100
                     Form4.Label1.Text = "終了しました。"
                     Form4.Command1.Enabled = True
+Err1:
                     If Err.Number = 1004 Then
                         MsgBox(netin1 & "ファイルが見つかりません。ファイル名およびファイルの保管場所が正しいかどうか確認してください。")
                         FileClose(1)
@@ -429,8 +432,9 @@ Public Class Form1
                         MsgBox("出力指定のファイルがエクセルデータではありません。もう一度確認してください。")
                         FileClose(1)
                     ElseIf Err.Number = 9 Then
-                        Form3.Hide()
+                        Form4.Hide()
                         MsgBox("ネット数の許容量が越えました。")
+                        FileClose(1)
                     End If
                     '終了
                     Array.Clear(saifile, 0, saifile.Length)
@@ -572,11 +576,12 @@ Public Class Form1
         fnlen = Len(fn)
         cuu = UCase(fn)
         ' These are the last three characters of the name in upper case: "a.xls" gives "XLS",
-        ' "a.xlsx" gives "LSX".
-        cuu = Mid(cuu, fnlen - 2, 3)
+        ' "a.xlsx" gives "LSX". A shorter name is taken whole.
+        cuu = Mid(cuu, Math.Max(fnlen - 2, 1), 3)
         If cuu = "XLS" Or cuu = "LSX" Then
             ComboBox5.Text = "Excel Data"
-        Else
+        ElseIf System.IO.File.Exists(fn) Then
+            ' Only a name of an existing file is guessed, so nothing is read while a path is typed.
             ' netformat has 31 slots.
             yosoku(fn, netformat, nn)
             ' Matches in netformat start at index 1, so nn = 2 means exactly one match, which is
@@ -750,11 +755,11 @@ Public Class Form1
 
         fnlen = Len(fn)
         cuu = UCase(fn)
-        cuu = Mid(cuu, fnlen - 2, 3)
+        cuu = Mid(cuu, Math.Max(fnlen - 2, 1), 3)
 
         If cuu = "XLS" Or cuu = "LSX" Then
             ComboBox1.Text = "Excel Data"
-        Else
+        ElseIf System.IO.File.Exists(fn) Then
             yosoku(fn, netformat, nn)
             If nn = 2 Then
                 ' Textin uses Form5, TextBox3 uses Form51 and TextBox4 uses Form52 for choosing
@@ -786,10 +791,10 @@ Public Class Form1
 
         fnlen = Len(fn)
         cuu = UCase(fn)
-        cuu = Mid(cuu, fnlen - 2, 3)
+        cuu = Mid(cuu, Math.Max(fnlen - 2, 1), 3)
         If cuu = "XLS" Or cuu = "LSX" Then
             ComboBox4.Text = "Excel Data"
-        Else
+        ElseIf System.IO.File.Exists(fn) Then
             yosoku(fn, netformat, nn)
             If nn = 2 Then
                 ComboBox4.Text = netformat(nn - 1)

@@ -95,9 +95,10 @@ Module mchtool
 		
 		rec = ""
 		FileOpen(2, InFname, OpenMode.Input)
-		rec = LineInput(2)
-		' The first line must be exactly "COUNT:". Otherwise MCount is left unchanged.
-		If rec <> "COUNT:" Then
+		If Not EOF(2) Then rec = LineInput(2)
+		' The first line must be exactly "COUNT:", with the count on a line after it. Otherwise
+		' MCount is left unchanged.
+		If rec <> "COUNT:" Or EOF(2) Then
 			MsgBox("選択されたファイルは置換えファイルではありません。")
 			FileClose(2)
 			
