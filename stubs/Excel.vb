@@ -106,6 +106,11 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
+        ' Makes the sheet the workbook's active one, which a cell must be on to be selected.
+        Public Sub Activate()
+            Sheet.Workbook.SetActiveSheet(Sheet.Workbook.GetSheetIndex(Sheet))
+        End Sub
+
         ' Saves the whole workbook under the name, as Excel does.
         Public Sub SaveAs(Filename As String)
             Workbook.SavedName = Filename
@@ -140,7 +145,11 @@ Namespace Microsoft.Office.Interop.Excel
             Return New Range(ws, ws.Sheet.LastRowNum + 1, lastCol)
         End Function
 
+        ' As in Excel, a cell of a sheet other than the active one cannot be selected.
         Public Sub [Select]()
+            If ws.Sheet.Workbook.ActiveSheetIndex <> ws.Sheet.Workbook.GetSheetIndex(ws.Sheet) Then
+                Throw New System.Runtime.InteropServices.COMException("Range クラスの Select メソッドが失敗しました。")
+            End If
             ws.Workbook.Application.Selected = Me
         End Sub
 

@@ -190,4 +190,21 @@ Public Class ExcelTests
                             If(reuse, "7: B=4 D=R5 E=10K" & vbLf & "8: B=5 D=C1 E=0.1U" & vbLf & "9: B=6 D=C2 E=0.1U", "7: B= D=R5" & vbLf & "8: B=4 D=C1 E=0.1U" & vbLf & "9: B=5 D=C2 E=0.1U") & vbLf, Cells(f.Textout.Text, "入力画面"))
         Next
     End Sub
+
+    ' Excel Data reads the first sheet also from a workbook saved with another sheet active.
+    <Fact>
+    Public Sub ExcelPartListFromAWorkbookSavedOnAnotherSheet()
+        Dim x = Book("in2.xls", "部品名,部品番号", "10k,R1")
+        Dim b = NPOI.SS.UserModel.WorkbookFactory.Create(New IO.MemoryStream(IO.File.ReadAllBytes(x)))
+        b.CreateSheet("Sheet2")
+        b.SetActiveSheet(1)
+        Using s As New IO.FileStream(x, IO.FileMode.Create)
+            b.Write(s)
+        End Using
+        Dim f = Parts(x, "Excel Data", "x2.xls")
+        f.ComboBox2.Text = "個別出力"
+        f.texcel1.Text = "1" : f.texcel2.Text = "2" : f.texcel3.Text = "2"
+        Assert.Empty(CloseMessages(Sub() f.Button6.PerformClick()))
+        Assert.EndsWith("4: B=1 D=R1 E=10K" & vbLf, Cells(f.Textout.Text, "入力画面"))
+    End Sub
 End Class

@@ -39,6 +39,7 @@ Module mnExcelIn
 
         c = 1
 
+        xlSheet.Activate() '選択できるのはアクティブなシートのセルだけ
         xlSheet.Cells.SpecialCells(Excel.XlCellType.xlCellTypeLastCell).Select()
         end1 = xlapp.ActiveCell.Row   '一番下の行番号
 
@@ -176,6 +177,7 @@ Module mnExcelIn
         xlBook = xlapp.Workbooks.Open(fname, ReadOnly:=True)
         xlSheet = xlBook.Worksheets(1)
 
+        xlSheet.Activate() '選択できるのはアクティブなシートのセルだけ
         xlSheet.Cells.SpecialCells(Excel.XlCellType.xlCellTypeLastCell).Select() '最後のセルを選択
         end1 = xlapp.ActiveCell.Row   '一番下の行番号
 
@@ -249,6 +251,7 @@ Module mnExcelIn
             Exit Sub
         End Try
 
+        xlSheet.Activate() '選択できるのはアクティブなシートのセルだけ
         xlSheet.Cells.SpecialCells(Excel.XlCellType.xlCellTypeLastCell).Select() '最後のセルを選択
         end1 = xlapp.ActiveCell.Row   '一番下の行番号
 

@@ -41,7 +41,9 @@ Module mnpexcelr
             app.Quit()
             Exit Sub
         End Try
-        ' The last used cell gives the last row to read.
+        ' The last used cell gives the last row to read. Only a cell of the active sheet can be
+        ' selected, and the workbook may have been saved with another sheet active.
+        sheet.Activate()
         sheet.Cells.SpecialCells(Excel.XlCellType.xlCellTypeLastCell).Select()
         Dim gyou As Integer
         gyou = app.ActiveCell.Row
