@@ -83,31 +83,41 @@ Public Class NetFormatTests
     <InlineData("INTERGRA", "intergra.net", "R1=10K/10K U1=74HC00/74HC00", True)>
     <InlineData("INTERGRA", "intergra2.net", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("Kicad(Pcbnew)", "kicad.net", "R1=10K/10K U1=74HC00/74HC00")>
+    <InlineData("Kicad(Pcbnew)", "kicad2.net", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("MM-COLMO_NEO & MM2", "mmc.net", Parts, True)>
     <InlineData("MENTOR", "mentor.net", "R1=R0603/10K U1=SO14/74HC00")>
     <InlineData("MENTOR", "mentor2.net", "NT1=SHORT/NETTIE R1=R0603/10K U1=SO14/74HC00", False, "GND:R1.2,U1.7 N1:U1.1,U1.2,U1.3 N2: VCC:R1.1,U1.14")>
     <InlineData("MYPCB", "mypcb.net", "R1=R0603/R0603 U1=SO14/SO14", True)>
     <InlineData("PADS2000", "pads2000.net", "R1=R0603/R0603 U1=SO14/SO14")>
     <InlineData("PADSPCB & LAYOUT & LOGIC", "padspcb.net", "R1=10K/10K U1=74HC00/74HC00")>
+    <InlineData("PADSPCB & LAYOUT & LOGIC", "padspcb2.net", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("PADS-POWERPCBV9", "pads9.net", "R1=R0603/R0603 U1=SO14/SO14", True)>
     <InlineData("PADS-POWERPCBV9", "pads9parts.net", "R1=R0603/R0603 TP1=/ U1=SO14/SO14", False, "")>
     <InlineData("PADSPERFORM", "padsperform.net", "")>
     <InlineData("Pcad(nlt)", "pcadnlt.net", "R1=R0603/ U1=SO14/", True)>
     <InlineData("Pcad(nlt)", "pcadnlt2.net", "NS1=NETSHORT/ R1=R0603/ U1=SO14/")>
     <InlineData("Pcad(wrl)", "pcadwrl.net", "", True)>
+    <InlineData("Pcad(wrl)", "pcadwrl2.net", "", False, "GND:R1.2,U1.7 N1_NAME_OF_23_CHARACTER:U1.1,U1.2,U1.3 VCC:R1.1,U1.14")>
     <InlineData("PCB EXPERT", "pcbexpert.net", "", True)>
     <InlineData("POWER-VIEW", "powerview.net", "", True)>
     <InlineData("PROTEL", "protel.net", Parts)>
     <InlineData("PROTEL2", "protel2.net", "R1=10K/R0603 U1=74HC00/SO14")>
     <InlineData("PULSONIX", "pulsonix.net", "")>
     <InlineData("START", "start.net", "", True)>
+    <InlineData("START", "start2.net", "")>
     <InlineData("START TXT", "starttxt.net", "", True)>
+    <InlineData("START TXT", "starttxt2.net", "")>
     <InlineData("TANGO", "tango.net", Parts)>
     <InlineData("Viewlogic", "viewlogic.net", Parts)>
+    <InlineData("Viewlogic", "viewlogic2.net", Parts, False, "GND:R1.2,U1.7 N1:U1.1,U1.2,U1.3 NC1:U1.4 NC2:U1.5 VCC:R1.1,U1.14")>
     <InlineData("WACOM SIMPLE NET", "wacom.net", "", True)>
     <InlineData("TYPE01", "type01.net", "")>
+    <InlineData("TYPE01", "type01b.net", "")>
     <InlineData("TYPE02", "type02.net", "")>
+    <InlineData("TYPE02", "type02b.net", "")>
     <InlineData("TYPE03", "type03.net", "")>
+    <InlineData("TYPE03", "type03b.net", "")>
+    <InlineData("TYPE03", "type03c.net", "")>
     <InlineData("OrCAD(VHDL)", "vhdl.vhd", "R1=10K/10K U1=74HC00/74HC00")>
     <InlineData("Or-CAD BOMLIST", "orcadbom.txt", "R1=10K/ U1=74HC00/", True, "")>
     <InlineData("TEMP", "type03.net", "", False, "")>
@@ -120,6 +130,25 @@ Public Class NetFormatTests
         Dim cand(100) As String, n As Integer
         yosoku(Dir & file, cand, n)
         If guessed Then Assert.Contains(format, cand.Take(n))
+    End Sub
+
+    ' SFX parts only, the last line a comment, read for the parts list (partsout 1).
+    <Fact>
+    Public Sub SfxPartsEndingInAComment()
+        Dim tp(100000) As String, tn(50000) As String, log = ""
+        CloseMessages(Sub() netr(Dir & "sfxparts.net", "SFX", "", 1, tp, tn, 0, log, "parts"))
+        Assert.Equal("R1=R0603/10K U1=SO14/74HC00", Norm(tp, False))
+    End Sub
+
+    ' pcsv1in puts the second field of the CSV line of a part's reference into its field 4; a
+    ' line without one leaves it empty.
+    <Fact>
+    Public Sub PinCsvGivesEachPartOnlyItsOwnLine()
+        Dim tp = {"2", "R0603; R1; 10K; ; ; ; ; ; ; ; ; ; ; ", "SO14; U1; 74HC00; X; ; ; ; ; ; ; ; ; ; "}
+        pcsv1in(Dir & "pincsv.csv", tp)
+        Dim f(50) As String
+        pts1in(f, tp(1)) : Assert.Equal("R1=A1", f(2) & "=" & f(4))
+        pts1in(f, tp(2)) : Assert.Equal("U1=", f(2) & "=" & f(4))
     End Sub
 
     ''' <summary>

@@ -76,6 +76,8 @@ Module mnpapin
                 End If
                 tempp(i) = temp
                 i = i + 1
+                ' A later line without a value, or a keyword line, stores nothing.
+                data(1) = ""
             End If
         Loop
 jj:

@@ -56,8 +56,8 @@ Module mnpwrin
                 If graph <> " " And k = 3 Then
                     s = 2 'signal net name should start from the third tsn array of TangoSuiteV1,therefore set tsn to 2
                     temptext = ""
-                    ' The net name must end in a space at or before column 25.
-                    For i = k To 25
+                    ' The net name ends at the first space after it.
+                    For i = k To drv
                         graph = Mid(templine1, i, 1)
                         If graph = " " Then
                             tsn(0) = temptext

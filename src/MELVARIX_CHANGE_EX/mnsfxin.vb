@@ -29,7 +29,6 @@ Module mnsfxin
         k = 1
         FileOpen(1, fname, OpenMode.Input)
         Do While Not EOF(1)
-nextline:
             templine1 = LineInput(1)
             cnt = 0
             tsn(1) = ""
@@ -45,13 +44,13 @@ nextline:
             For pos = 1 To drv
                 graph = Mid(templine1, pos, 1)
                 If graph = "#" And pos = 1 Then
-                    GoTo nextline
+                    Continue Do
                 End If
                 ' The *PARTS line itself is never stored as a part.
                 If netname = "*PARTS" Then
                     temptext = "parts"
                     checknet = "good"
-                    GoTo nextline
+                    Continue Do
                 End If
                 If graph = "'" Then
                     cnt = cnt + 1

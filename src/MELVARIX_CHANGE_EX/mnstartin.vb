@@ -54,7 +54,7 @@ Module mnstartin
             Dim lastel As String = broken(numels - 1)
             Dim brokenlast() As String = lastel.Split("(")
 
-            If brokenlast(0) = "NET" And brokenlast(1) <> "ADD)" Then
+            If brokenlast(0) = "NET" AndAlso brokenlast.Length > 1 AndAlso brokenlast(1) <> "ADD)" Then
                 checknet = "good"
 
                 ' s > 2 only once a pin is stored; a header with no pins is dropped when the next

@@ -75,14 +75,14 @@ Module mnstarttin
                 iitwe = nettools.Length
                 ' Lines whose first token is "**" are ignored.
                 If nettools(0) = "**" Then
-                ElseIf ntflag = 0 And iitwe > 1 And nettools(1) = ":" Then
+                ElseIf ntflag = 0 And iitwe > 1 AndAlso nettools(1) = ":" Then
                     checknet = "good"
                     net(0) = nettools(0)
                     ntpos = 2
                     ntflag = 1
-                    ' Pins start at the third token, and the last token is never read. If the line
-                    ' ends in a space, that last token is empty. "U1(3)" becomes "U1.3".
-                    For n = 2 To iitwe - 2
+                    ' Pins start at the third token. If the line ends in a space, the last token is
+                    ' empty and skipped. "U1(3)" becomes "U1.3".
+                    For n = 2 To iitwe - 1
 
                         If nettools(n) <> "" Then
                             nettools(n) = nettools(n).Replace("(", ".")
@@ -91,7 +91,7 @@ Module mnstarttin
                             ntpos = ntpos + 1
                         End If
                     Next n
-                ElseIf ntflag = 1 And iitwe > 1 And nettools(1) = ":" Then
+                ElseIf ntflag = 1 And iitwe > 1 AndAlso nettools(1) = ":" Then
                     ' A new header closes the previous net. Its pin count is the slots used after
                     ' the name and count, e.g. ntpos 5 gives 3 pins.
                     net(1) = ntpos - 2
@@ -100,7 +100,7 @@ Module mnstarttin
                     numnet = numnet + 1
                     net(0) = nettools(0)
                     ntpos = 2
-                    For n = 2 To iitwe - 2
+                    For n = 2 To iitwe - 1
 
                         If nettools(n) <> "" Then
                             nettools(n) = nettools(n).Replace("(", ".")
@@ -109,9 +109,9 @@ Module mnstarttin
                             ntpos = ntpos + 1
                         End If
                     Next n
-                ElseIf ntflag = 1 And iitwe > 0 And nettools(1) <> ":" Then
-                    ' On a continuation line, every token but the last is a pin of the open net.
-                    For n = 0 To iitwe - 2
+                ElseIf ntflag = 1 And iitwe > 0 AndAlso (iitwe = 1 OrElse nettools(1) <> ":") Then
+                    ' On a continuation line, every token is a pin of the open net.
+                    For n = 0 To iitwe - 1
 
                         If nettools(n) <> "" Then
                             nettools(n) = nettools(n).Replace("(", ".")

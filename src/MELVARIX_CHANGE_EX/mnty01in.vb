@@ -87,20 +87,23 @@ Module mnty01in
                         newrt = newrt + c1 'ADD C1 BY C1 TO NEWRT
                     End If
                 Next cc
-                ' Stores the token that ended the line, with the same "-" to "." rule.
-                tempnet(inet) = ""
-                num_points = 0 'ALLOW ONLY ONE DECIMAL PER NUMBER
-                ll = Len(newrt) - 0
-                For xm = 1 To ll
-                    Dim c2 As String = Mid(newrt, xm, 1) 'IF NUMBER HAS - SIGN CHANGE TO .
-                    If c2 = "-" And xm <> 1 And num_points = 0 Then
-                        c2 = "."
-                        num_points = 1
-                    End If
-                    tempnet(inet) = tempnet(inet) + c2
-                Next
-                inet = inet + 1
-                newrt = ""
+                ' Stores the token that ended the line, with the same "-" to "." rule; a line ending
+                ' in a space or tab has already stored its last token.
+                If newrt <> "" Then
+                    tempnet(inet) = ""
+                    num_points = 0 'ALLOW ONLY ONE DECIMAL PER NUMBER
+                    ll = Len(newrt) - 0
+                    For xm = 1 To ll
+                        Dim c2 As String = Mid(newrt, xm, 1) 'IF NUMBER HAS - SIGN CHANGE TO .
+                        If c2 = "-" And xm <> 1 And num_points = 0 Then
+                            c2 = "."
+                            num_points = 1
+                        End If
+                        tempnet(inet) = tempnet(inet) + c2
+                    Next
+                    inet = inet + 1
+                    newrt = ""
+                End If
 
                 '****************************************************************************************
                 '**READ TWO STRINGS AHEAD IF CHECKPART = 3 AND CHECK FOR NON SPACES IN BEGINNING OF LINE**

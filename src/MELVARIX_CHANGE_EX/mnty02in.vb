@@ -39,6 +39,7 @@ Module mnty02in
                         tempn(ic) = textbox1 'STORE IN TEMPN
                         ic = ic + 1
                         tempnets(0) = ""
+                        netpins = 0
                     End If
                 Else
                     ' Split is on each single space, so a line starting with a space puts "" in

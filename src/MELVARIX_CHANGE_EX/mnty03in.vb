@@ -46,10 +46,9 @@ Module mnty03in
                 ' AND NOT SPACES
                 '********************
                 If formloop = 0 Then 'FIND FIRST NET
-                    ' Any line is taken as a name here, so two blank lines in a row start a net
-                    ' with an empty name.
+                    ' A blank line here starts no net, so the next line is still taken as the name.
                     tpt(0) = tstring
-                    formloop = 1
+                    If tstring <> "" Then formloop = 1
                 Else
                     '********************************
                     '* FORMLOOP = 1 IF NOT BLANK

@@ -48,6 +48,11 @@ Module mnviein
                     tempp(0) = ic - 1  'NUMBER OF NETS-1
                     ic = 1 '
                     formloop = 0 'MARK PART
+                    ' Parts-only output stops at the first net, as it does below.
+                    If partsout = 1 Then
+                        FileClose(1)
+                        Exit Sub
+                    End If
                     ' Jumps into the net loop on this same line. For restarts at j = 1, so
                     ' ".ADD_TER" is rebuilt there and opens the first net. The steps between here
                     ' and label 12 are passed over on this path.
@@ -137,7 +142,8 @@ Module mnviein
                     a = ""
                     x(0) = ""
                     ' The .ADD_TER line then gives the first pin's part, its pin and the net name,
-                    ' in that order.
+                    ' in that order. The first pin takes x(2), so a net without a .TER line has one.
+                    pincnt = 3
                     formloop = 2
 
                 ElseIf formloop = 4 And a = ".TER" Then 'LOOK FOR PIN MARK 

@@ -62,7 +62,7 @@ Module mpcbnewin
             pl = parts.Length
 
             If parts(0) = "(" And w = 0 Then
-                If parts(1).Contains("/") And pl >= 5 Then
+                If pl >= 5 AndAlso parts(1).Contains("/") Then
                     ' parts(3) is the reference used as the pin prefix, and parts(4) is written as
                     ' the value.
                     tempp(partno) = parts(4) & ";" & parts(3) & ";" & parts(4) & "; ; ; ; ; ; ; ; ; ; ;"

@@ -41,6 +41,8 @@ Module mpcsv1in
                 len1 = len1 + 1
                 iCSV = 0
                 temp1 = ""
+                ' A field this line lacks is empty, not the one of an earlier line.
+                Array.Clear(csvpa, 0, csvpa.Length)
                 '
                 '       カンマで区切る（csvリスト）
                 '
