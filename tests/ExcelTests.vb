@@ -149,6 +149,9 @@ Public Class ExcelTests
         f.ComboBox1.Text = "PROTEL"
         Assert.Equal({"ネット数の許容量が越えました。"}, CloseMessages(Sub() f.Button6.PerformClick()))
         Assert.False(My.MyProject.Forms.Form4.Visible)
+        ' A net file that is not there: the message names it.
+        CloseMessages(Sub() f.Textin.Text = "/tmp/none.net")
+        Assert.Equal({"/tmp/none.netファイルが見つかりません。ファイル名およびファイルの保管場所が正しいかどうか確認してください。"}, CloseMessages(Sub() f.Button6.PerformClick()))
         f.ComboBox1.Text = ""
         Assert.Equal({"変換ファイルフォーマットを指定してください。"}, CloseMessages(Sub() f.Button6.PerformClick()))
         f.ComboBox1.Text = "Excel Data"

@@ -425,7 +425,8 @@ Public Class Form1
                     Form4.Label1.Text = "終了しました。"
                     Form4.Command1.Enabled = True
 Err1:
-                    If Err.Number = 1004 Then
+                    ' 53 is a file that is not found, 1004 one that Excel cannot open.
+                    If Err.Number = 1004 Or Err.Number = 53 Then
                         MsgBox(netin1 & "ファイルが見つかりません。ファイル名およびファイルの保管場所が正しいかどうか確認してください。")
                         FileClose(1)
                     ElseIf Err.Number = 7 Then
