@@ -88,22 +88,20 @@ Module mnty01in
                     End If
                 Next cc
                 ' Stores the token that ended the line, with the same "-" to "." rule; a line ending
-                ' in a space or tab has already stored its last token.
-                If newrt <> "" Then
-                    tempnet(inet) = ""
-                    num_points = 0 'ALLOW ONLY ONE DECIMAL PER NUMBER
-                    ll = Len(newrt) - 0
-                    For xm = 1 To ll
-                        Dim c2 As String = Mid(newrt, xm, 1) 'IF NUMBER HAS - SIGN CHANGE TO .
-                        If c2 = "-" And xm <> 1 And num_points = 0 Then
-                            c2 = "."
-                            num_points = 1
-                        End If
-                        tempnet(inet) = tempnet(inet) + c2
-                    Next
-                    inet = inet + 1
-                    newrt = ""
-                End If
+                ' in a space or tab has already stored its last token, and the empty slot is reused.
+                tempnet(inet) = ""
+                num_points = 0 'ALLOW ONLY ONE DECIMAL PER NUMBER
+                ll = Len(newrt) - 0
+                For xm = 1 To ll
+                    Dim c2 As String = Mid(newrt, xm, 1) 'IF NUMBER HAS - SIGN CHANGE TO .
+                    If c2 = "-" And xm <> 1 And num_points = 0 Then
+                        c2 = "."
+                        num_points = 1
+                    End If
+                    tempnet(inet) = tempnet(inet) + c2
+                Next
+                If newrt <> "" Then inet = inet + 1
+                newrt = ""
 
                 '****************************************************************************************
                 '**READ TWO STRINGS AHEAD IF CHECKPART = 3 AND CHECK FOR NON SPACES IN BEGINNING OF LINE**
