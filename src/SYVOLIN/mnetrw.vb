@@ -596,9 +596,7 @@ Module mnetrw
     ''' Writes tempp and tempn to fname with the writer chosen by the output name cname.
     ''' </summary>
     Sub netw(ByRef fname As String, ByRef cname As String, ByRef fpname As String, ByRef tempp() As String, ByRef tempn() As String)
-        Dim format As String
-        format = cname
-        Select Case format
+        Select Case cname
             Case "ACCEL"
                 Call naccout(fname, tempp, tempn)
             Case "ALLEGRO"
