@@ -285,7 +285,7 @@ Public Class Form1
                 ' An error from here on goes to Err1, where its number picks the message.
                 On Error GoTo Err1
                 Form4.Show()
-                Form4.ProgressBar1.Value = CSng("10")
+                Form4.ProgressBar1.Value = 10
                 Form4.Label1.Text = "ネット変換処理中"
 
                 netin1 = Me.Textin.Text
@@ -651,7 +651,7 @@ Err1:
             MsgBox("読込用エクセルの部品番号の列番号を指定して下さい。")
         Else
             Form4.Show()
-            Form4.ProgressBar1.Value = CSng("0")
+            Form4.ProgressBar1.Value = 0
             Form4.Label1.Text = "新ネット処理中"
             netin1 = Me.TextBox3.Text
             netin1data = Me.ComboBox4.Text
