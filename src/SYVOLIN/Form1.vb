@@ -240,13 +240,13 @@ Public Class Form1
         ReDim devjigyou(54)
         dRec = 1
 
-        Dim httpd As Integer
+        Dim revprt As Integer
         Dim i2, se As Integer
         ' Passed to netr as 1 or 0.
         If CheckBox7.CheckState = CheckState.Checked Then
-            httpd = 1
+            revprt = 1
         Else
-            httpd = 0
+            revprt = 0
         End If
 
         ReDim devmasterdata2(100)
@@ -299,7 +299,7 @@ Public Class Form1
                 netout1 = Me.Textout.Text
                 devdata1 = ""
                 ' bddata and saifile hold up to 100001 entries each.
-                netr(netin1, netin1data, netout1, dRec, bddata, saifile, httpd, dev, "parts", devdata1)
+                netr(netin1, netin1data, netout1, dRec, bddata, saifile, revprt, dev, "parts", devdata1)
 
                 If devdata1 = "bad" Then
                     Form4.Hide()
@@ -626,11 +626,11 @@ Err1:
         ReDim devdataz1(50000)
         ReDim devdataz2(50000)
 
-        Dim httpd As Integer
+        Dim revprt As Integer
         If CheckBox7.CheckState = CheckState.Checked Then
-            httpd = 1
+            revprt = 1
         Else
-            httpd = 0
+            revprt = 0
         End If
 
         If Me.TextBox3.Text = "" Then
@@ -662,7 +662,7 @@ Err1:
             ef = ""
             ' The new net goes into devdataz2 and saidata. An empty netout1 means no file is
             ' written.
-            netr(netin1, netin1data, netout1, sno, devdataz2, saidata, httpd, dev, "parts", ef)
+            netr(netin1, netin1data, netout1, sno, devdataz2, saidata, revprt, dev, "parts", ef)
             If ef = "bad" Then
                 MsgBox("比較１のネットフォーマットが一致していません。もう一度フォーマットを確認してください。")
                 Form4.Hide()
@@ -677,7 +677,7 @@ Err1:
                 netout1 = ""
                 ef = ""
                 ' The old net goes into devdataz1 and kyudata, with sno shared across both calls.
-                netr(netin1, netin1data, netout1, sno, devdataz1, kyudata, httpd, dev, "parts", ef)
+                netr(netin1, netin1data, netout1, sno, devdataz1, kyudata, revprt, dev, "parts", ef)
                 If ef = "bad" Then
                     MsgBox("旧ネットのネットフォーマットが一致していません。もう一度フォーマットを確認してください。")
                     Form4.Hide()
