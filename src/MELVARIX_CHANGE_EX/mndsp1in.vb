@@ -58,7 +58,7 @@ Module mndsp1in
 
                         ' A net with no pins is dropped instead of being stored with count 0.
                         If cnt <> 2 Then
-                            temp80(1) = CInt(cnt - 2)
+                            temp80(1) = cnt - 2
                             Call ntsout(temp80, temp40ss)
 
                             tempn(jj) = temp40ss
@@ -97,7 +97,7 @@ Module mndsp1in
 
             If cnt > 2 Then
                 ' The last net has no .NET line after it, so it is flushed here if it has pins.
-                temp80(1) = CInt(cnt - 2)
+                temp80(1) = cnt - 2
                 Call ntsout(temp80, temp40ss)
                 tempn(jj) = temp40ss
                 jj = jj + 1

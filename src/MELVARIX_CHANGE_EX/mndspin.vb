@@ -60,7 +60,7 @@ Module mndspin
                         ' Slots 0 and 1 hold the name and the pin count, so three pins leave cnt
                         ' at 5 and a count of 3. Here a net with no pins is still stored, with
                         ' count 0.
-                        temp80(1) = CInt(cnt - 2)
+                        temp80(1) = cnt - 2
                         Call ntsout(temp80, temp40ss)
 
                         tempn(jj) = temp40ss
@@ -85,7 +85,7 @@ Module mndspin
             ' The last net has no NET line after it, so it is flushed after the file ends, and
             ' only if it has pins.
             If cnt > 2 Then
-                temp80(1) = CInt(cnt - 2)
+                temp80(1) = cnt - 2
                 Call ntsout(temp80, temp40ss)
                 tempn(jj) = temp40ss
                 jj = jj + 1

@@ -39,7 +39,7 @@ Module mneagin
                 ' Once a part is expected, a line not starting with a space ends the current net,
                 ' and so does a blank line. Continuation lines must be indented.
                 If stt = 2 And tents <> " " Then
-                    temp80(1) = CInt(cnt - 2)
+                    temp80(1) = cnt - 2
                     temp40 = ""
                     Call ntsout(temp80, temp40)
                     tempn(jj) = temp40
@@ -100,7 +100,7 @@ Module mneagin
                 'logic to handle last net
                 If stt = 2 Then
                     ' Flushes a last net that no blank or unindented line followed.
-                    temp80(1) = CInt(cnt - 2)
+                    temp80(1) = cnt - 2
                     temp40 = ""
                     Call ntsout(temp80, temp40)
                     tempn(jj) = temp40

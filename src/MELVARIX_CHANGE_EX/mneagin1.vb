@@ -117,7 +117,7 @@ Module mneagin1
                         ElseIf tents = ";" And stt = 21 Then
                             ' A ; ends a net only in state 21. cnt is reset by the next SIGNAL,
                             ' not here.
-                            temp80(1) = CInt(cnt - 2)
+                            temp80(1) = cnt - 2
                             temp40 = ""
                             Call ntsout(temp80, temp40)
                             tempn(jj) = temp40
