@@ -224,7 +224,7 @@ Module mnExcelIn
         Dim prefix, numl1, strl1, strr, numr1 As String
         Dim st, en, w As Integer
         Dim rno As String
-        Dim net_type, net1, piy As Integer
+        Dim startrow, net1, piy As Integer
 
         Dim xlBook As Excel.Workbook
         Dim xlSheet As Excel.Worksheet
@@ -242,7 +242,7 @@ Module mnExcelIn
             st = CInt(CDbl(Form1.texcel1.Text)) 'ネット番号
             en = CInt(CDbl(Form1.texcel2.Text)) 'ネットポイント開始
             piy = CInt(CDbl(Form1.texcel3.Text))
-            net_type = CInt(CDbl(Form1.texcel4.Text))
+            startrow = CInt(CDbl(Form1.texcel4.Text))
 
         Catch ex As Exception
 
@@ -257,8 +257,8 @@ Module mnExcelIn
 
         prefix = ""
         k = 1
-        ' net_type is used as the first data row.
-        For i = net_type To end1 Step 1
+        ' startrow is used as the first data row.
+        For i = startrow To end1 Step 1
             rno = xlSheet.Cells(i, st).Value
             Call mcheck1(rno)
 

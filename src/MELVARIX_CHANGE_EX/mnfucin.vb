@@ -12,7 +12,7 @@ Module mnfucin
         Dim ls As Integer
         Dim pv As String
         Dim linenodes As Integer
-        Dim comment As String = ""
+        Dim refprefix As String = ""
 
         '********************************************************************
         '* This subroutine reads a netlist file in HP NelisttoBoard 3.1 format.
@@ -179,7 +179,7 @@ end2:
                     ElseIf (netenable = 17 And pv = ",") Then
                         ' Counting PIN as the first field, the fourth field is the reference. The
                         ' sixth field onward is the pin, so a node is stored as "REF.PIN".
-                        comment = stmp + "."
+                        refprefix = stmp + "."
                         stmp = ""
                         netenable = 18
                     ElseIf (netenable = 18 And pv = ",") Then
@@ -192,7 +192,7 @@ end2:
                 If (netenable = 19) Then
                     ' The pin is stored after the line ends, so the pin text runs to the end of
                     ' the line.
-                    netw(linenodes) = comment + stmp
+                    netw(linenodes) = refprefix + stmp
                     stmp = ""
                     linenodes = linenodes + 1
                     netenable = 14

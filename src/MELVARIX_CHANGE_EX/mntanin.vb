@@ -9,7 +9,7 @@ Module mntanin
         Dim intnt As String
         Dim net(50000) As String
         Dim numnet As Integer
-        Dim doublequ As Integer
+        Dim ntpos As Integer
         Dim inet As Integer
         Dim linbuf1 As String
         Dim ptsbeg As Integer
@@ -108,8 +108,8 @@ Module mntanin
 
         'get nets
         inet = 1
-        ' doublequ is the next pin slot, because slots 0 and 1 hold the name and count.
-        doublequ = 2
+        ' ntpos is the next pin slot, because slots 0 and 1 hold the name and count.
+        ntpos = 2
         bufout = ""
         Do Until EOF(1)
             linbuf = LineInput(1)
@@ -125,26 +125,26 @@ Module mntanin
                 ElseIf intnt = "" And inet = 1 And bufout <> "" And net(0) = "" Then
                     net(0) = bufout
                     bufout = ""
-                    doublequ = 2
+                    ntpos = 2
                     inet = 2
                 ElseIf (intnt = " " Or intnt = "") And inet = 2 And bufout <> "" And net(0) <> "" Then
                     lennt = Len(bufout)
                     lennt = lennt + 1
-                    net(doublequ) = ""
+                    net(ntpos) = ""
                     For i = 1 To lennt
                         ntrec = Mid(bufout, i, 1)
                         If ntrec = "," And i <> 1 Then
                             ntrec = "."
                         End If
 
-                        net(doublequ) = net(doublequ) & ntrec
+                        net(ntpos) = net(ntpos) & ntrec
                     Next i
-                    doublequ = doublequ + 1
+                    ntpos = ntpos + 1
                     bufout = ""
                     Exit For
                 ElseIf intnt = ")" And inet = 2 Then
-                    ' ")" closes the net. The count is slots used, e.g. doublequ 5 gives 3 pins.
-                    net(1) = doublequ - 2
+                    ' ")" closes the net. The count is slots used, e.g. ntpos 5 gives 3 pins.
+                    net(1) = ntpos - 2
                     bufout = ""
                     mntsout.ntsout(net, bufout)
                     tempn(numnet) = bufout
