@@ -213,7 +213,7 @@ Public Class FExcelCmp
         Form4.Show()
 
         '/* プログレスバー */
-        Form4.ProgressBar1.Value = CSng("0")
+        Form4.ProgressBar1.Value = 0
         Form4.Label1.Text = "変換処理中"
         '/* int 後  */
         Dim sp_ex1 As String

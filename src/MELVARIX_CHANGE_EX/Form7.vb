@@ -72,7 +72,7 @@ Public Class Form7
         'RENZOKU ホトベーションましん　チャンジミー
         p = 1
         ' temp(0) holds the count of net lines, and the lines start at temp(1).
-        Lh = CInt(CDbl(temp(0)))
+        Lh = CInt(temp(0))
         While p <= Lh
             buf = ""
             Call ts1net(tempn, temp(p))
