@@ -19,7 +19,7 @@ Public Class Form7
         Dim buf As String
         Dim InsCode As String
         Dim inddat1 As String
-        Dim BoardVersion As String           'DAT
+        Dim netfile As String           'DAT
         Dim fname As String
         Dim maxline As Integer
         Dim ref_max As Integer
@@ -58,16 +58,16 @@ Public Class Form7
 
         ' Any text other than exactly 入力ファイル takes the output file settings.
         If (TextBox1.Text = "入力ファイル") Then
-            BoardVersion = Fmain.TextBox1.Text
+            netfile = Fmain.TextBox1.Text
             temps = Fmain.ComboBox1.Text
 
         Else
-            BoardVersion = Fmain.TextBox2.Text
+            netfile = Fmain.TextBox2.Text
             temps = Fmain.ComboBox2.Text
 
         End If
 
-        Call netr(BoardVersion, temps, InsCode, maxline, max_l, temp, ref_max, ChgLine, "change")
+        Call netr(netfile, temps, InsCode, maxline, max_l, temp, ref_max, ChgLine, "change")
 
         'RENZOKU ホトベーションましん　チャンジミー
         p = 1
@@ -105,7 +105,7 @@ Public Class Form7
             p = p + 1
         End While
 
-        Call netw(BoardVersion, temps, InsCode, max_l, temp)
+        Call netw(netfile, temps, InsCode, max_l, temp)
         ' For the output file, the message warns that a later net conversion undoes these edits.
         If TextBox1.Text = "入力ファイル" Then
             MsgBox("入力ファイルに対して変更いたしました。（注意）この後にネット変換を実行して下さい。")
