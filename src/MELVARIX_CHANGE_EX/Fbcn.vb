@@ -11,7 +11,7 @@ Public Class Fbcn
     '----------------------------------
     'Form load 処理 
     '----------------------------------
-    Private Sub Fbcc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Fbcn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim cur As Integer
         Dim fpath1 As String = ""
@@ -109,7 +109,7 @@ Public Class Fbcn
     '----------------------------------
     'フォーム　クローズ処理 
     '----------------------------------
-    Private Sub Fbcc_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Fbcn_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
 
     End Sub
