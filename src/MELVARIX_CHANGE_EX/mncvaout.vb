@@ -8,7 +8,7 @@ Module mncvaout
     ''' Writes the parts in tempp and the nets in tempn as a CADVANCE net list to fname, replacing
     ''' any existing file. Both arrays hold their record count in element 0.
     ''' </summary>
-    Public Sub ncavout(ByRef fname As String, ByRef tempp() As String, ByRef tempn() As String)
+    Public Sub ncvaout(ByRef fname As String, ByRef tempp() As String, ByRef tempn() As String)
 
         Dim cF As String
         Dim myname, revout, rev As String

@@ -604,7 +604,7 @@ Module mnetrw
             Case "CADIX XID"
                 Call nsfxout(fname, tempp, tempn)
             Case "CADVANCE"
-                Call ncavout(fname, tempp, tempn)
+                Call ncvaout(fname, tempp, tempn)
             Case "CR2000"
                 Call ncr2out(fname, tempp, tempn)
             Case "CR3000"
