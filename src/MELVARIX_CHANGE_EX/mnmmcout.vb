@@ -26,13 +26,13 @@ Namespace MELVARIX_CHANGE_EX
                 Select Case ddcc
                     Case "."
                         fname2 = fname2 + ddcc + "PRT"
-                        GoTo vb6WAKARANAI785
+                        GoTo FNAME2END
                     Case Else
                         fname2 = fname2 + ddcc
                 End Select
             Next B
             fname2 = fname2 + ".PRT"
-vb6WAKARANAI785:
+FNAME2END:
             'パーツファイルの加工
             temp1 = temp1 + "$PTS" + EnterCode
             For RCOUNT = 1 To tempp(0)
