@@ -27,7 +27,7 @@ Module mchgpin
         crlf = vbCrLf
 
         'RENZOKU ホトベーションましん　チャンジミー
-        For p = 1 To CInt(CDbl(tempn(0)))
+        For p = 1 To CInt(tempn(0))
 
             Call ts1net(max_l, tempn(p))
             buf = max_l(0) + "; " + max_l(1) + ": "
@@ -134,7 +134,7 @@ pinjump1:
         crlf = vbCrLf
 
         'RENZOKU ホトベーションましん　チャンジミー
-        For p = 1 To CInt(CDbl(tempn(0)))
+        For p = 1 To CInt(tempn(0))
 
             Call ts1net(max_l, tempn(p))
             buf = max_l(0) + "; " + max_l(1) + ": "
