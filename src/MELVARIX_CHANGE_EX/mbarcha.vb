@@ -404,7 +404,6 @@ aa6:
                 r1net = ""                  '前の出力を消去する
 
                 leng = Len(ts7)
-                leng = leng
                 If leng = 0 Then
                     If chaend = 0 Then
                         MsgBox("文字置換え機能により文字が無くなったか、もしくは最初から情報が無い可能性があります。文字置換え処理を行っていない可能性があります。")

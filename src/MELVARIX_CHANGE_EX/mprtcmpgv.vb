@@ -81,7 +81,6 @@ Module mprtcmpgv
         End While
 
         i1 = 0
-        i1 = 0
         ' ref2 and ref3 hold 1001 entries, so more unpaired records than that raise error 9.
         While (ref4(i1) <> "")
             If ref4(i1) <> "-" Then
